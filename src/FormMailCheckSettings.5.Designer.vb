@@ -1,0 +1,4 @@
+Partial Class FormMailCheckSettings
+    Inherits System.Windows.Forms.Form
+
+End Class
