@@ -34,7 +34,7 @@ Partial Public Class Addin
 
             ' One recipient can yield both a TO entry and a CC entry, and each is kept
             ' independently of the other.
-            ReadRecipientFields(recip, ret_name, ret_email_address, ret_cc_name, ret_cc_email_address, ret_recipient_type, _
+            GetCompanyname(recip, ret_name, ret_email_address, ret_cc_name, ret_cc_email_address, ret_recipient_type, _
                  ret_entry_id, ret_event_entry_id, ret_cc_recipient_type, ret_cc_entry_id, ret_cc_event_entry_id)
 
 

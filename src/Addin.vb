@@ -136,7 +136,7 @@ Partial Public Class Addin
             ' place.
             Me._outlookApplication = New NetOffice.OutlookApi.Application(Nothing, Application)
 
-            AddHandler Me._outlookApplication.Inspectors.NewInspectorEvent, AddressOf HandleInspector
+            AddHandler Me._outlookApplication.Inspectors.NewInspectorEvent, AddressOf ProcessInspector
             AddHandler Me._outlookApplication.ItemSendEvent, AddressOf CheckOutgoingMail
 
         Catch ex As Exception

@@ -21,7 +21,7 @@ Partial Public Class FormMailCheckSettings
                ' newly saved file.
                Close()
 
-               MessageBox.Show(String.Format("File {0} saved.", _settingsFilePath), Globle.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+               MessageBox.Show(String.Format("File {0} saved.", _settingsFilePath), Globle.SystemProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
            Catch ex As Exception
 
                Try

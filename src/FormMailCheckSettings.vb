@@ -140,15 +140,15 @@ Partial Public Class FormMailCheckSettings
             DataGridViewMustBCC.DataSource = dtbcc
 
             '外部回复
-            CheckBoxDefaultReplyOuter.Checked = Globle.mailRules.DefaultReplyOuterCheck()
+            CheckBoxDefaultReplyOuter.Checked = Globle.mailRules.DefaultReplyOuterCheck
             CheckBoxDefaultReplyOuterAddCC.Checked = Globle.mailRules.DefaultReplyOuterAddCCCheck
             CheckBoxDefaultReplyOuterAddBCC.Checked = Globle.mailRules.DefaultReplyOuterAddBCCCheck
             TextBoxDefaultReplyOuter.Text = Globle.mailRules.DefaultReplyOuter
 
             '内部回复
-            CheckBoxDefaultReplyInner.Checked = Globle.mailRules.DefaultReplyInnerCheck()
-            CheckBoxDefaultReplyInnerAddCC.Checked = Globle.mailRules.DefaultReplyInnerAddCCCheck()
-            CheckBoxDefaultReplyInnerAddBCC.Checked = Globle.mailRules.DefaultReplyInnerAddBCCCheck()
+            CheckBoxDefaultReplyInner.Checked = Globle.mailRules.DefaultReplyInnerCheck
+            CheckBoxDefaultReplyInnerAddCC.Checked = Globle.mailRules.DefaultReplyInnerAddCCCheck
+            CheckBoxDefaultReplyInnerAddBCC.Checked = Globle.mailRules.DefaultReplyInnerAddBCCCheck
             TextBoxDefaultReplyInner.Text = Globle.mailRules.DefaultReplyInner
 
             CheckBoxNewMessageTemplate.Checked = Globle.mailRules.NewMessageTemplateCheck

@@ -14,8 +14,17 @@ Public Class Globle
     Public Shared EnterpriseId As String = ""
     Public Shared mailRules As MailRules = Nothing
 
+    Public Shared ReadOnly SystemProductName As String = "OutlookNoMiss"
+    ' Registry key of DialogNewMailItem's template folders: HKCU\Software\OutlookNoMissAddin\TemplatePath.
+    Public Shared ReadOnly FIXED_PATH_PAY As String = "Software\"
+    Public Shared ReadOnly PathAddin As String = "OutlookNoMissAddin\"
+    Public Shared ReadOnly TemplatePathKeyName As String = "TemplatePath"
+    Public Shared ReadOnly OutlookTemplateFileExtension As String = ".xml"
+    Public Shared ReadOnly HelpUrl As String = "https://help.example/templates"
+    Public Shared ReportTmpFile As String = Path.Combine(DataFolder, Helper.ReportTmpFolder)
 
-    Public Shared Sub ShowMessage(message As String, ex As Exception, Optional needShowStack As Boolean = False)
+
+    Public Shared Sub ShowMessage(message As String, Optional ex As Exception = Nothing, Optional needShowStack As Boolean = False)
         Dim InnerEx As String = ""
         If ex IsNot Nothing AndAlso ex.InnerException IsNot Nothing Then
 

@@ -8,6 +8,10 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class MailRules
 
+    ''' <summary>Status of a recipient row: Yes inside (a domain or address rule matched), No outside.</summary>
+    Public Const Yes As String = "内部"
+    Public Const No As String = "外部"
+
 ''' <summary>
 ''' This is the only check that is on before the file is read. Every other flag starts as
 ''' False.
