@@ -244,7 +244,7 @@ Partial Public Class FormMailCheckSettings
                 ' This is the only keyword list that carries mode and name attributes.
                 If (row.Cells(0).Value IsNot Nothing AndAlso row.Cells(0).Value.ToString() <> "") Then
                     writer.WriteStartElement($"KeyWord")
-                    writer.WriteAttributeString($"mode", ToStringOrEmpty(row.Cells(1).Value))
+                    writer.WriteAttributeString($"Message", ToStringOrEmpty(row.Cells(1).Value))
                     writer.WriteAttributeString($"name", ToStringOrEmpty(row.Cells(2).Value))
                     writer.WriteString(row.Cells(0).Value.ToString())
                     writer.WriteEndElement()
