@@ -14,7 +14,7 @@ Namespace NetOffice.OutlookApi
         Inherits COMObject
         Implements IEnumerable(Of T)
 
-        Protected ReadOnly List As New List(Of T)
+        Protected List As New List(Of T)
 
         Public ReadOnly Property Count As Integer
             Get
@@ -59,6 +59,7 @@ Namespace NetOffice.OutlookApi
         Private _languageSettings As OfficeApi.LanguageSettings
         Private _version As String = "16.0.0.0"
         Private _itemSend As Application_ItemSendEventHandler
+        Private ReadOnly _subscribed As New List(Of Application_ItemSendEventHandler)
 
         ''' <summary>Starts Outlook, as the host does.</summary>
         Public Sub New()
@@ -72,6 +73,7 @@ Namespace NetOffice.OutlookApi
         ''' <summary>Wraps the Outlook the host handed in.</summary>
         Public Sub New(parentObject As Object, comProxy As Object)
             _host = DirectCast(comProxy, Application)._host
+            _inspectors = New Inspectors(_host._inspectors)
         End Sub
 
         Public ReadOnly Property Session As [NameSpace]
@@ -82,7 +84,7 @@ Namespace NetOffice.OutlookApi
 
         Public ReadOnly Property Inspectors As Inspectors
             Get
-                Return _host._inspectors
+                Return _inspectors
             End Get
         End Property
 
@@ -128,6 +130,7 @@ Namespace NetOffice.OutlookApi
         Public Custom Event ItemSendEvent As Application_ItemSendEventHandler
             AddHandler(value As Application_ItemSendEventHandler)
                 _host._itemSend = CType([Delegate].Combine(_host._itemSend, value), Application_ItemSendEventHandler)
+                _subscribed.Add(value)
             End AddHandler
             RemoveHandler(value As Application_ItemSendEventHandler)
                 _host._itemSend = CType([Delegate].Remove(_host._itemSend, value), Application_ItemSendEventHandler)
@@ -141,16 +144,26 @@ Namespace NetOffice.OutlookApi
         ''' marked sent and moved to Sent Items. Returns True when it was sent.</summary>
         Public Function SendItem(mail As MailItem) As Boolean
             Dim cancel As Boolean = False
-            RaiseEvent ItemSendEvent(mail, cancel)
+            ' As Outlook does, an add-in whose handler fails does not stop the send.
+            Try
+                RaiseEvent ItemSendEvent(mail, cancel)
+            Catch ex As Exception
+                Console.Error.WriteLine("ItemSend handler failed: " & ex.Message)
+            End Try
+
             If cancel Then Return False
             mail.Sent = True
             mail.Move(Session.GetDefaultFolder(OlDefaultFolders.olFolderSentMail))
             Return True
         End Function
 
+        ''' <summary>Releases the wrapper: the events it was asked for no longer reach their handlers.</summary>
         Public Overrides Sub Dispose()
-            If _host IsNot Me Then Return
-            _itemSend = Nothing
+            For Each handler In _subscribed
+                _host._itemSend = CType([Delegate].Remove(_host._itemSend, handler), Application_ItemSendEventHandler)
+            Next
+            _subscribed.Clear()
+            _inspectors.Dispose()
         End Sub
     End Class
 
@@ -277,19 +290,45 @@ Namespace NetOffice.OutlookApi
         End Sub
     End Class
 
+    ''' <summary>The open windows. A wrapper's Inspectors is a view of the host's that hears its
+    ''' NewInspector until the wrapper is released.</summary>
     Public Class Inspectors
         Inherits OutlookCollection(Of Inspector)
 
+        Private ReadOnly _core As Inspectors
+        Private ReadOnly _views As New List(Of Inspectors)
+
         Public Event NewInspectorEvent As Inspectors_NewInspectorEventHandler
+
+        Friend Sub New()
+            _core = Me
+        End Sub
+
+        Friend Sub New(core As Inspectors)
+            _core = core
+            List = core.List
+            core._views.Add(Me)
+        End Sub
 
         ''' <summary>Opens an item in a new window and tells the add-ins.</summary>
         Public Function Open(item As Object) As Inspector
             Dim i As New Inspector(item)
-            AddItem(i)
-            RaiseEvent NewInspectorEvent(i)
+            _core.AddItem(i)
+            For Each view In {_core}.Concat(_core._views).ToList()
+                view.RaiseNewInspector(i)
+            Next
             Return i
         End Function
+
+        Private Sub RaiseNewInspector(i As Inspector)
+            RaiseEvent NewInspectorEvent(i)
+        End Sub
+
+        Public Overrides Sub Dispose()
+            _core._views.Remove(Me)
+        End Sub
     End Class
+
 
     Public Class MailItem
         Inherits COMObject

@@ -19,3 +19,14 @@ Public Module TestData
     End Function
 
 End Module
+
+Public Module Host
+
+    ''' <summary>Loads the add-in into the host as Outlook does.</summary>
+    Public Function Connect(host As NetOffice.OutlookApi.Application) As Addin
+        Dim addin As New Addin()
+        addin.OnConnection(host, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, New Object() {})
+        Return addin
+    End Function
+
+End Module
