@@ -30,3 +30,29 @@ Public Module Host
     End Function
 
 End Module
+
+Public Module Mails
+
+    ''' <summary>A received mail with its sender and recipients given as "Name &lt;address&gt;".</summary>
+    Public Function Received(host As NetOffice.OutlookApi.Application, senderName As String, senderAddress As String, ParamArray recipients As String()) As NetOffice.OutlookApi.MailItem
+        Dim mail = DirectCast(host.CreateItem(NetOffice.OutlookApi.Enums.OlItemType.olMailItem), NetOffice.OutlookApi.MailItem)
+        mail.SenderName = senderName
+        mail.SenderEmailAddress = senderAddress
+        mail.SenderEmailType = If(senderAddress.StartsWith("/o="), "EX", "SMTP")
+        For Each r In recipients
+            Dim parts = r.Split("<"c)
+            mail.Recipients.Add(parts(1).TrimEnd(">"c)).Name = parts(0).Trim()
+        Next
+        Return mail
+    End Function
+
+    Public Function Contacts(host As NetOffice.OutlookApi.Application) As List(Of NetOffice.OutlookApi.ContactItem)
+        Return host.Session.GetDefaultFolder(NetOffice.OutlookApi.Enums.OlDefaultFolders.olFolderContacts).Items.Cast(Of NetOffice.OutlookApi.ContactItem)().ToList()
+    End Function
+
+    ''' <summary>A text of the add-in's resources.</summary>
+    Public Function Resource(name As String) As String
+        Return New Resources.ResourceManager("OutlookNoMissAddin.Resources", GetType(Addin).Assembly).GetString(name)
+    End Function
+
+End Module
