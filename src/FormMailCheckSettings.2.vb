@@ -8,14 +8,14 @@ Partial Public Class FormMailCheckSettings
     ''' state of the controls. Every section and its list are written whether or not that section is
     ''' enabled, so turning a check off keeps its entries for next time.
     ''' </summary>
-    Public Sub SaveSettingXml()
+    Public Function SaveSettingXml() As Boolean
 
         ' This runs before the writer is created, so rejected input leaves the existing file
         ' untouched. An empty box passes and is saved as an empty element.
         If (Me.TextBoxMaxAttachmentSize.Text <> "" AndAlso Not IsNumeric(Me.TextBoxMaxAttachmentSize.Text)) Then
             Globle.ShowMessage($"最大附件大小必须是数值。如：1.44 代表 1.44 MB", Nothing, False)
             Me.TextBoxMaxAttachmentSize.Focus()
-            Exit Sub
+            Return False
         End If
 
         ' Opening the writer on a path creates or truncates the file at once. WriteStartDocument
@@ -244,7 +244,7 @@ Partial Public Class FormMailCheckSettings
                 ' This is the only keyword list that carries mode and name attributes.
                 If (row.Cells(0).Value IsNot Nothing AndAlso row.Cells(0).Value.ToString() <> "") Then
                     writer.WriteStartElement($"KeyWord")
-                    writer.WriteAttributeString($"Message", ToStringOrEmpty(row.Cells(1).Value))
+                    writer.WriteAttributeString($"mode", ToStringOrEmpty(row.Cells(1).Value))
                     writer.WriteAttributeString($"name", ToStringOrEmpty(row.Cells(2).Value))
                     writer.WriteString(row.Cells(0).Value.ToString())
                     writer.WriteEndElement()
@@ -326,6 +326,7 @@ Partial Public Class FormMailCheckSettings
             ' way.
             writer.Close()
         End Try
+        Return True
+    End Function
 
-    End Sub
 End Class

@@ -8,7 +8,9 @@ Partial Public Class FormMailCheckSettings
        Private Sub SaveClicked(ByVal o As System.Object, ByVal s As System.EventArgs) Handles ButtonOK.Click
            ' The millisecond timestamp keeps each backup name distinct, since File.Copy without
            ' overwrite throws if the name already exists.
-           Dim bak As String = _settingsFilePath & String.Format(".{0}", DateTime.Now.ToString("yyyy-MM-dd HH.mm.ss.fff"))
+           ' Backups go into DataFolder\Backup, the folder Clear backup folder empties.
+           Directory.CreateDirectory(Path.Combine(Globle.DataFolder, "Backup"))
+           Dim bak As String = Path.Combine(Globle.DataFolder, "Backup", Path.GetFileName(_settingsFilePath)) & String.Format(".{0}", DateTime.Now.ToString("yyyy-MM-dd HH.mm.ss.fff"))
            ' With no settings file, no backup is made, so a later restore attempt fails and is
            ' ignored.
            If File.Exists(_settingsFilePath) Then
@@ -16,7 +18,9 @@ Partial Public Class FormMailCheckSettings
            End If
 
            Try
-               SaveSettingXml()
+               ' A refused value has been reported and leaves the file and the form as they are.
+               If Not SaveSettingXml() Then Return
+
                ' An exception from Close or the message box still restores the backup over the
                ' newly saved file.
                Close()

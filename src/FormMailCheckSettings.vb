@@ -1,6 +1,7 @@
 Imports System.Text
 Imports System.IO
 Imports System.Xml
+Imports OutlookNoMissAddin.Helper
 
 Partial Public Class FormMailCheckSettings
     Inherits System.Windows.Forms.Form
@@ -43,21 +44,21 @@ Partial Public Class FormMailCheckSettings
 
             'domains
             Dim domains As DataTable = New DataTable
-            Dim domainsArry As String() = {"group", "domain", "sign"}
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, "//domains/domain", domainsArry, domains)
+            Dim domainsArry As String() = {"Value", NoMissAddinResources.FullDomain, NoMissAddinResources.AlternateDomain}
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.Domains, domainsArry, domains)
 
             '邮件地址
             Dim dtEmails As DataTable = New DataTable
-            Dim emailsArry As String() = {"receiver", "group", "sign"}
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, "//newEmails/newEmail", emailsArry, dtEmails)
+            Dim emailsArry As String() = {"Email", NoMissAddinResources.UserId, NoMissAddinResources.AlternateDomain}
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.Emails, emailsArry, dtEmails)
 
             Dim dtPass As DataTable = New DataTable
-            Dim passArry As String() = {"receiver", "group", "sign"}
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, "//mustCC/CC", passArry, dtPass)
+            Dim passArry As String() = emailsArry
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustCCEmails, passArry, dtPass)
 
             Dim dtbcc As DataTable = New DataTable
-            Dim bccArry As String() = {"receiver", "group", "sign"}
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, "//mustBCC/BCC", bccArry, dtbcc)
+            Dim bccArry As String() = emailsArry
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustBCCEmails, bccArry, dtbcc)
 
 
             '邮件发送发送的时间
@@ -70,10 +71,10 @@ Partial Public Class FormMailCheckSettings
             NumericUpDownDeferredDeliveryPassword.Value = CDec(Globle.mailRules.DeferredDeliveryTimePassword)
 
             CheckBoxDomains.Checked = Globle.mailRules.DomainsCheck
-            DataGridViewDomains.DataSource = domains
+            DataGridViewDomains.DataSource = AsGridColumns(domains)
 
             CheckBoxEmails.Checked = Globle.mailRules.EmailsCheck
-            DataGridViewEmails.DataSource = dtEmails
+            DataGridViewEmails.DataSource = AsGridColumns(dtEmails)
 
             '附件检查
             CheckBoxAttachment.Checked = Globle.mailRules.AttachmentCheck
@@ -132,12 +133,12 @@ Partial Public Class FormMailCheckSettings
             '必须抄送
             CheckBoxMustCC.Checked = Globle.mailRules.MustCCCheck
             CheckBoxMustCCOnlyOuter.Checked = Globle.mailRules.MustCCOnlyOuter
-            DataGridViewMustCC.DataSource = dtPass
+            DataGridViewMustCC.DataSource = AsGridColumns(dtPass)
 
             '必须密送
             CheckBoxMustBCC.Checked = Globle.mailRules.MustBCCCheck
             CheckBoxMustBCCOnlyOuter.Checked = Globle.mailRules.MustBCCOnlyOuter
-            DataGridViewMustBCC.DataSource = dtbcc
+            DataGridViewMustBCC.DataSource = AsGridColumns(dtbcc)
 
             '外部回复
             CheckBoxDefaultReplyOuter.Checked = Globle.mailRules.DefaultReplyOuterCheck
@@ -166,17 +167,27 @@ Partial Public Class FormMailCheckSettings
     ''' <summary> List 转换成 DataTable
     ''' </summary>
     Public Shared Function ConvertToDataTable(Of t)(ByVal list As IList(Of t)) As DataTable
-        ' Builds a one-column table named "Text", with one row per element in list order; for
+        ' Builds a one-column table named "Name" (the column the keyword grids bind), with one row per element in list order; for
         ' example, {"a", "b"} gives two rows. An empty list gives the column with no rows. A null
         ' list throws on the For Each.
         Dim table As DataTable = New DataTable()
-        table.Columns.Add("Text")
+        table.Columns.Add("Name")
         For Each obj As t In list
             Dim row As DataRow = table.NewRow()
-            row("Text") = obj
+            row("Name") = obj
             table.Rows.Add(row)
         Next
 
+        Return table
+    End Function
+
+    ''' <summary>
+    ''' Names the second and third columns of a row table, read from the attributes SaveSettingXml
+    ''' writes, as the grids bind them.
+    ''' </summary>
+    Private Shared Function AsGridColumns(table As DataTable) As DataTable
+        table.Columns(2).ColumnName = "Remark"
+        table.Columns(1).ColumnName = "Name"
         Return table
     End Function
 

@@ -145,14 +145,14 @@ If InNode.InnerText <> "" Then
 			' Only a column whose name equals "Message" fills Message. Every other
 			' column writes Remark, so with more than one such column the last one
 			' wins.
-			If Columns(j) = "Message" Then
+			If Columns(j) = NoMissAddinResources.Message Then
 				K.Message = InNode.Attributes(Columns(j)).Value
 			Else
 				K.Remark = InNode.Attributes(Columns(j)).Value
 			End If
 
 		Else
-			If Columns(j) = "Message" Then
+			If Columns(j) = NoMissAddinResources.Message Then
 				K.Message = ""
 			Else
 				' A missing attribute leaves Message or Remark as "", not Nothing.

@@ -18,7 +18,7 @@ Namespace Helper
         Public Const Email As String = "MailAddress"
         Public Const UserId As String = "mode"
         Public Const Descriptor As String = "KeyWord"
-        Public Const Message As String = "Message"
+        Public Const Message As String = "mode"
         Public Const AlternateDomain As String = "name"
 
         Public Const DomainsCheck As String = "/MailCheck/DeferredDelivery/DomainCheck"
