@@ -45,8 +45,8 @@ Module Program
                     Console.WriteLine(addin.GetCustomUI(ribbonId))
                 Next
             Case "click"
-                Dim control = FindControl(addin, id)
-                If control Is Nothing Then Return Fail("No control " & id)
+                Dim control = FindControl(addin, id, "onAction")
+                If control Is Nothing Then Return Fail("No control " & id & " with onAction")
                 Console.WriteLine("{0} -> {1}", id, control.GetAttribute("onAction"))
                 Callback(addin, control.GetAttribute("onAction"), id, control.GetAttribute("tag"))
                 While Windows.Forms.Application.OpenForms.Count > 0
@@ -56,7 +56,7 @@ Module Program
                 PrintContacts(outlook)
                 PrintMail("Open mail", newMail)
             Case "menu", "tip"
-                Dim control = FindControl(addin, id)
+                Dim control = FindControl(addin, id, "id")
                 If control Is Nothing Then Return Fail("No control " & id)
                 For Each callbackName In {"getContent", "getScreentip", "getSupertip"}
                     If control.HasAttribute(callbackName) Then Console.WriteLine("{0}: {1}", callbackName, Callback(addin, control.GetAttribute(callbackName), id, control.GetAttribute("tag")))
@@ -143,24 +143,24 @@ Module Program
         Return mail
     End Function
 
-    ''' <summary>The control with this id in either ribbon, or in the content of a dynamic menu.</summary>
-    Private Function FindControl(addin As Addin, id As String) As XmlElement
+    ''' <summary>The control with this id and attribute in either ribbon, or in the content of a dynamic menu.</summary>
+    Private Function FindControl(addin As Addin, id As String, attribute As String) As XmlElement
         For Each ribbonId In RibbonIds
-            Dim found = FindIn(addin, addin.GetCustomUI(ribbonId), id)
+            Dim found = FindIn(addin, addin.GetCustomUI(ribbonId), id, attribute)
             If found IsNot Nothing Then Return found
         Next
         Return Nothing
     End Function
 
-    Private Function FindIn(addin As Addin, xml As String, id As String) As XmlElement
+    Private Function FindIn(addin As Addin, xml As String, id As String, attribute As String) As XmlElement
         If String.IsNullOrEmpty(xml) Then Return Nothing
         Dim doc As New XmlDocument()
         doc.LoadXml(xml)
         For Each element As XmlElement In doc.SelectNodes("//*[@id]")
-            If element.GetAttribute("id") = id Then Return element
+            If element.GetAttribute("id") = id AndAlso element.HasAttribute(attribute) Then Return element
         Next
         For Each element As XmlElement In doc.SelectNodes("//*[@getContent]")
-            Dim found = FindIn(addin, CStr(Callback(addin, element.GetAttribute("getContent"), element.GetAttribute("id"), element.GetAttribute("tag"))), id)
+            Dim found = FindIn(addin, CStr(Callback(addin, element.GetAttribute("getContent"), element.GetAttribute("id"), element.GetAttribute("tag"))), id, attribute)
             If found IsNot Nothing Then Return found
         Next
         Return Nothing

@@ -247,9 +247,9 @@ Partial Public Class Addin
                                 myXmlDoc.XmlResolver = Nothing
                                 myXmlDoc.Load(MailCheckSettingXml)
                                 Dim node As Object
-                                node = myXmlDoc.SelectSingleNode("/Setting/新建邮件弹窗")
+                                node = myXmlDoc.SelectSingleNode(NoMissAddinResources.TemplateAction)
                                 If node IsNot Nothing Then
-                                    node.InnerText = "n"
+                                    node.SetAttribute(NoMissAddinResources.Action.[new], CStr(False))
 
                                     ' This overwrites the settings file in UTF-8.
                                     Using writer As TextWriter = New StreamWriter(MailCheckSettingXml, False, System.Text.Encoding.UTF8)

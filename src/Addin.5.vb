@@ -227,7 +227,7 @@ Partial Public Class Addin
 
     Public Function GetTemplates(control As NetOffice.OfficeApi.IRibbonControl) As String
         Try
-            ' Both dynamic menus list the same Summary_Templates folder; only the route menu gets
+            ' Both dynamic menus list the same template folder that OnConnection installs; only the route menu gets
             ' the extra Edit Template button.
             Dim summary_folder As String = "Summary_Templates"
 
@@ -235,10 +235,10 @@ Partial Public Class Addin
             ' A dynamicMenu callback must return a menu element in the 2009 customui namespace.
             Dim xml As New System.Text.StringBuilder("<menu xmlns=""http://schemas.microsoft.com/office/2009/07/customui"">")
 
-            xml.Append(BuildTemplateXml(Path.Combine(Globle.DataFolder, summary_folder), control.Id))
+            xml.Append(BuildTemplateXml(Globle.OutlookTemplateFolder, control.Id))
 
             If control.Id.IndexOf(RibbonControlIds.route_template_dynamic_menu_item_button) >= 0 Then
-                xml.Append("<button id=""" & control.Id & """ label=""Edit Template"" tag=""" & Globle.OutlookTemplateFolder & """ />")
+                xml.Append("<button id=""" & control.Id & """ label=""Edit Template"" tag=""" & SpecialCharacterReplacer.replaceXmlNonPermit(Globle.OutlookTemplateFolder) & """ onAction=""OnDynamicAction"" />")
             End If
             xml.Append("</menu>")
             Return xml.ToString()
@@ -264,7 +264,7 @@ Partial Public Class Addin
             'get template file path and name
 
             If Not Path.GetFileNameWithoutExtension(file).StartsWith("_") Then
-                xml.Append("<button id=""" & prefixControlId & "_file" & CStr(_fileIndex) & """ label=""" & SpecialCharacterReplacer.replaceXmlNonPermit(Path.GetFileNameWithoutExtension(file)) & """ tag=""" & SpecialCharacterReplacer.replaceXmlNonPermit(file) & """ />")
+                xml.Append("<button id=""" & prefixControlId & "_file" & CStr(_fileIndex) & """ label=""" & SpecialCharacterReplacer.replaceXmlNonPermit(Path.GetFileNameWithoutExtension(file)) & """ tag=""" & SpecialCharacterReplacer.replaceXmlNonPermit(file) & """ onAction=""OnDynamicAction"" getSupertip=""GetDynamicSupertip"" getImage=""GetDynamicImage"" />")
                 _fileIndex += 1
             End If
 
@@ -306,7 +306,7 @@ Partial Public Class Addin
         Dim description As New StringBuilder("")
         Try
             If control.Tag <> "" Then
-                If control.Id.IndexOf("menu") >= 0 Then
+                If Directory.Exists(control.Tag) Then
                     Return String.Format(My.Resources.does_not_have_settings, control.Tag)
                 ElseIf File.Exists(control.Tag) = False Then
                     Return String.Format(My.Resources.message_file_is_missing, control.Tag)

@@ -42,9 +42,8 @@ Public Class DialogNewMailItem
 
     Private Sub DialogNewMailItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' The key is opened writable so a default folder can be stored; if the key is absent,
-            ' the default is used without being saved.
-            Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay, True)
+            ' The key is created when absent and opened writable, so a default folder can be stored.
+            Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay)
             Dim PathTemplateValue As String = ""
 
             If PathKey IsNot Nothing Then
@@ -91,9 +90,7 @@ Public Class DialogNewMailItem
             FolderBrowserDialogTemplatePath.SelectedPath = LinkLabelTemplatePath.Text
             If FolderBrowserDialogTemplatePath.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
-                Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay, True)
-                ' If the key is absent, this throws before the label or list changes, and
-                ' ShowMessage reports it.
+                Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay)
                 PathKey.SetValue(TemplatePathKey, FolderBrowserDialogTemplatePath.SelectedPath)
                 PathKey.Close()
                 LinkLabelTemplatePath.Text = FolderBrowserDialogTemplatePath.SelectedPath
