@@ -78,7 +78,8 @@ Public Class DialogCompress
     End Sub
 
     Private Sub DialogCompress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey(REG_STORE & REG_VALUE_NAME, True)
+        ' The key is created on the first run, so that OK finds it.
+        Dim regKey As RegistryKey = Registry.CurrentUser.CreateSubKey(REG_STORE & REG_VALUE_NAME)
         Dim codePage As String = regKey.GetValue("CodePage", 932)
         Dim zipFileName As String = regKey.GetValue("ZipFileName", "")
         ' The stored ZipPassword is not read back; the box starts from DefaultPassword, which the

@@ -551,11 +551,11 @@ Partial Class FormMailCheckResult
         Me.TableLayoutPanel1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.TableLayoutPanel1.ColumnCount = 1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.FlowLayoutPanel1, 6, 1)
+        Me.TableLayoutPanel1.Controls.Add(Me.FlowLayoutPanel1, 0, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.FlowLayoutPanel3, 0, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.DataGridViewEmails, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.DataGridViewError, 0, 2)
-        Me.TableLayoutPanel1.Controls.Add(Me.FlowLayoutPanel2, 5, 3)
+        Me.TableLayoutPanel1.Controls.Add(Me.FlowLayoutPanel2, 0, 3)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel1.Margin = New System.Windows.Forms.Padding(2)

@@ -100,12 +100,16 @@ Public Class FormMailCheckResult
                 End If
                 TextBoxZipFileName.Text = Me.ZipFileName
                 TextBoxPassword.Text = compressionDialog.TextBoxPassword.Text
+                ' The password the archive gets is the one noted and mailed below.
+                Password = TextBoxPassword.Text
 
                 If _item.Attachments.Count > 0 Then
                     If Me.ZipFileName Is Nothing OrElse Me.ZipFileName.Trim() = "" Then
                         Me.ZipFileName = String.Format("outlooknomiss-{0}.xlsm", DateTime.Now.ToString("yyyyMMddTHHmmssfffZ"))
                     End If
                     Me.ZipFileName = Path.Combine(Path.Combine(Globle.DataFolder, FolderDataName), ZipFileName)
+                    Directory.CreateDirectory(Path.Combine(Globle.DataFolder, FolderDataName))
+                    Directory.CreateDirectory(Path.Combine(Globle.DataFolder, FolderTempName))
 
                     Dim os As OperatingSystem = Environment.OSVersion
                     Dim codepage As System.Text.Encoding
@@ -208,12 +212,12 @@ Public Class FormMailCheckResult
             Next
 
 
-            Me.DataGridViewError.Columns(0).Width = 0
+            Me.DataGridViewError.Columns(0).Width = Me.DataGridViewError.Columns(0).MinimumWidth
             Me.DataGridViewError.Columns(1).Width = Me.DataGridViewError.Width - 60
             Me.DataGridViewEmails.Columns("ColumnCheck").Width = 69
-            Me.DataGridViewEmails.Columns("ColumnEmail").Width = 106
-            Me.DataGridViewEmails.Columns("ColumnType").Width = ((Me.DataGridViewEmails.Width - 175) * 2 / 5 - 15)
-            Me.DataGridViewEmails.Columns("ColumnName").Width = ((Me.DataGridViewEmails.Width - 175) * 3 / 5 - 15)
+            Me.DataGridViewEmails.Columns("ColumnType").Width = 106
+            Me.DataGridViewEmails.Columns("ColumnName").Width = ((Me.DataGridViewEmails.Width - 175) * 2 / 5 - 15)
+            Me.DataGridViewEmails.Columns("ColumnEmail").Width = ((Me.DataGridViewEmails.Width - 175) * 3 / 5 - 15)
 
 
             If (Not HasOuter) Then

@@ -395,7 +395,7 @@ Partial Class FormMailCheckSettings
         'TableLayoutPanel2
         Me.TableLayoutPanel2.ColumnCount = 1
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel2.Controls.Add(Me.FlowLayoutPanel3, 2, 3)
+        Me.TableLayoutPanel2.Controls.Add(Me.FlowLayoutPanel3, 0, 3)
         Me.TableLayoutPanel2.Controls.Add(Me.DataGridViewDomains, 0, 1)
         Me.TableLayoutPanel2.Controls.Add(Me.FlowLayoutPanel2, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Label1, 0, 2)

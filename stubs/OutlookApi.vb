@@ -457,6 +457,13 @@ Namespace NetOffice.OutlookApi
         Public Property Address As String = ""
         Public Property Type As String = "SMTP"
         Public Property AddressEntryUserType As OlAddressEntryUserType = OlAddressEntryUserType.olSmtpAddressEntry
+        ''' <summary>The SMTP address of a mail's sender.</summary>
+        Public ReadOnly Property SmtpAddress As String
+            Get
+                Return Address
+            End Get
+        End Property
+
         ''' <summary>The entries of a distribution list; Nothing for a single address.</summary>
         Public Property Members As Object
 

@@ -6,6 +6,8 @@ Public Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
+    ''' <summary>Called once for each other modal window, to fill it in and close it.</summary>
+    Public Property OnModal As Action(Of Form)
     Private ReadOnly _answers As Queue(Of DialogResult)
     Private ReadOnly _handled As New HashSet(Of Form)
     Private ReadOnly _timer As New Timer With {.Interval = 30}
@@ -21,7 +23,10 @@ Public Class Dialogs
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso _handled.Add(f) Then
                 Texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
+            ElseIf f.Modal AndAlso f.Visible AndAlso OnModal IsNot Nothing AndAlso _handled.Add(f) Then
+                OnModal.Invoke(f)
             End If
+
         Next
     End Sub
 
