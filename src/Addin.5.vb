@@ -229,7 +229,6 @@ Partial Public Class Addin
         Try
             ' Both dynamic menus list the same template folder that OnConnection installs; only the route menu gets
             ' the extra Edit Template button.
-            Dim summary_folder As String = "Summary_Templates"
 
 
             ' A dynamicMenu callback must return a menu element in the 2009 customui namespace.
