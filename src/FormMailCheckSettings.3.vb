@@ -9,8 +9,8 @@ Partial Public Class FormMailCheckSettings
            ' The millisecond timestamp keeps each backup name distinct, since File.Copy without
            ' overwrite throws if the name already exists.
            ' Backups go into DataFolder\Backup, the folder Clear backup folder empties.
-           Directory.CreateDirectory(Path.Combine(Globle.DataFolder, "Backup"))
-           Dim bak As String = Path.Combine(Globle.DataFolder, "Backup", Path.GetFileName(_settingsFilePath)) & String.Format(".{0}", DateTime.Now.ToString("yyyy-MM-dd HH.mm.ss.fff"))
+           Dim backupFolder As String = Directory.CreateDirectory(Path.Combine(Globle.DataFolder, "Backup")).FullName
+           Dim bak As String = Path.Combine(backupFolder, Path.GetFileName(_settingsFilePath)) & String.Format(".{0}", DateTime.Now.ToString("yyyy-MM-dd HH.mm.ss.fff"))
            ' With no settings file, no backup is made, so a later restore attempt fails and is
            ' ignored.
            If File.Exists(_settingsFilePath) Then
