@@ -209,7 +209,7 @@ Partial Public Class Addin
                                             Dim objRegex As New System.Text.RegularExpressions.Regex(strPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
                                             full_name = recipient.Name
-                                            Dim strArray() As String = objRegex.Match(full_name).Value.Split(","c)
+                                            Dim strArray() As String = objRegex.Split(full_name)
 
 
                                             If strArray.Length > 1 Then

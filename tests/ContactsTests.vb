@@ -23,17 +23,17 @@ Public Class ContactsTests
         Dim host As New Application()
         host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Jiro Sato", .Address = "/o=ex/cn=jiro", .PrimarySmtpAddress = "jiro@example.com", .FirstName = "Jiro", .LastName = "Sato"})
         Dim addin = Select_(host,
-                            Received(host, "Taro Yamada", "taro@a.example", "山田 花子 <hanako@b.example>"),
+                            Received(host, "Taro Yamada", "taro@a.example", "山田 花子 <hanako@b.example>", "Yamada,Taro <yt@b.example>"),
                             Received(host, "鈴木　一郎", "ichiro@c.example"),
                             Received(host, "Jiro Sato", "/o=ex/cn=jiro"))
 
         Using dialogs As New Dialogs()
             addin.OnAction(New RibbonControl(Buttons.RiboonAddinOfficeNN))
-            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 4)}, dialogs.Texts)
+            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 5)}, dialogs.Texts)
         End Using
 
         Dim names = Contacts(host).Select(Function(c) String.Join("|", c.Email1Address, c.FirstName, c.LastName)).ToList()
-        Assert.Equal({"taro@a.example|Taro|Yamada", "hanako@b.example||山田 花子", "ichiro@c.example|一郎|鈴木", "jiro@example.com|Jiro|Sato"}, names)
+        Assert.Equal({"taro@a.example|Taro|Yamada", "hanako@b.example|花子|山田", "yt@b.example|Yamada|Taro", "ichiro@c.example|一郎|鈴木", "jiro@example.com|Jiro|Sato"}, names)
     End Sub
 
     <Theory>
