@@ -146,7 +146,7 @@ Partial Class DialogCompress
         Me.CheckBoxGenerateFileName.Name = "CheckBoxGenerateFileName"
         Me.CheckBoxGenerateFileName.Size = New System.Drawing.Size(191, 26)
         Me.CheckBoxGenerateFileName.TabIndex = 1
-        Me.CheckBoxGenerateFileName.Text = "Password Generate"
+        Me.CheckBoxGenerateFileName.Text = "File Name Generate"
         Me.CheckBoxGenerateFileName.UseVisualStyleBackColor = True
         '
         'LinkLabelHelp

@@ -19,7 +19,7 @@ Public Class DialogCompress
             End If
             ' The key must already exist: OpenSubKey returns Nothing for a missing key, and
             ' SetValue below would then throw.
-            Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey(REG_STORE & REG_VALUE_NAME, True)
+            Dim regKey As RegistryKey
             regKey = Registry.CurrentUser.OpenSubKey(REG_STORE & REG_VALUE_NAME, True)
             regKey.SetValue("CodePage", ComboBoxCodePage.SelectedValue)
             ' A generated date name is never saved, so the last typed name survives for later
@@ -27,9 +27,10 @@ Public Class DialogCompress
             If CheckBoxGenerateFileName.Checked = False Then
                 regKey.SetValue("ZipFileName", TextBoxZipFileName.Text)
             End If
-            ' Generated or empty passwords are never saved; only a typed one is stored.
+            ' Generated or empty passwords are never saved; only a typed one is stored, encrypted
+            ' for the current Windows user.
             If CheckBoxGeneratePassword.Checked = False And Not TextBoxPassword.Text = "" Then
-                regKey.SetValue("ZipPassword", TextBoxPassword.Text)
+                regKey.SetValue("ZipPassword", System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(TextBoxPassword.Text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
             End If
             regKey.SetValue("AutoGenerateFileName", CheckBoxGenerateFileName.Checked)
             regKey.SetValue("AutoGeneratePassword", CheckBoxGeneratePassword.Checked)
@@ -116,7 +117,7 @@ Public Class DialogCompress
         cp.Add(20932, "Japanese EUC-JP")
         cp.Add(50220, "Japanese JIS")
         cp.Add(936, "Chinese Simplified Chusjp Cncjs1")
-        cp.Add(1200, "Unicode (Big-Endian)")
+        cp.Add(1200, "Unicode")
         cp.Add(950, "Chinese Traditional Chttia Ct")
         cp.Add(1201, "Unicode (Big-Endian)")
         cp.Add(1250, "Central European Roman Windows Latin 2 Windows Latin 2")
@@ -180,8 +181,7 @@ Public Class DialogCompress
 
     Private Sub LinkLabelHelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
         Try
-            Using proc As New System.Diagnostics.Process
-                System.Diagnostics.Process.Start("http://help.example/?page_id=104")
+            Using proc As System.Diagnostics.Process = System.Diagnostics.Process.Start("http://help.example/?page_id=104")
             End Using
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)

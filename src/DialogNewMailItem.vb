@@ -27,7 +27,7 @@ Public Class DialogNewMailItem
                 If ListBoxTemplate.SelectedItems.Count > 0 Then
                     SelectedTemplatePath = TemplatePaths(ListBoxTemplate.SelectedIndex)
                 Else
-                    SelectedTemplatePath = TemplatePaths(ListBoxTemplate.SelectedIndex)
+                    SelectedTemplatePath = ""
                 End If
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Me.Close()
@@ -112,8 +112,9 @@ Public Class DialogNewMailItem
     Private Sub Render(ByVal path As String)
         Try
             ' A new list on each call keeps paths from a previously shown folder out of the
-            ' lookup.
+            ' lookup; the list box is emptied with it, before a missing folder can throw.
             TemplatePaths = New List(Of String)
+            ListBoxTemplate.Items.Clear()
 
             ' A missing or unreadable folder throws here, and the error goes to ShowMessage.
             Dim files() As String = Directory.GetFiles(path, "*" & OutlookTemplateFileExtension)
@@ -127,7 +128,6 @@ Public Class DialogNewMailItem
             ' Sorting before the list box is filled keeps item i of ListBoxTemplate matched to
             ' TemplatePaths(i); every SelectedIndex lookup depends on that order.
             TemplatePaths.Sort()
-            ListBoxTemplate.Items.Clear()
             For Each templatePath As String In TemplatePaths
                 ListBoxTemplate.Items.Add(System.IO.Path.GetFileNameWithoutExtension(templatePath))
             Next
@@ -145,8 +145,8 @@ Public Class DialogNewMailItem
 
     Private Sub ListBoxTemplate_DoubleClick(sender As System.Object, e As System.EventArgs) Handles ListBoxTemplate.DoubleClick
         Try
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             SelectedTemplatePath = TemplatePaths(ListBoxTemplate.SelectedIndex)
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
             ShowMessage("", ex, False)

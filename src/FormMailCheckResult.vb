@@ -131,7 +131,8 @@ Public Class FormMailCheckResult
                     End If
                     zipfile.CompressionLevel = Ionic.Zlib.CompressionLevel.Default
 
-                    For Each att In _item.Attachments
+                    ' A copy of the collection is walked, since Delete below removes from the live one.
+                    For Each att In Enumerable.ToList(Enumerable.Cast(Of Object)(_item.Attachments))
                         If Not Globle.IsExcluded(att.DisplayName, Globle.mailRules.ExcludeExts) Then
 
                             Dim attfullpath As String = Path.Combine(Path.Combine(Globle.DataFolder, FolderDataName), Path.GetFileName(CStr(att.DisplayName)))
@@ -155,9 +156,9 @@ Public Class FormMailCheckResult
                     If totalLength > 0 Then
                         zipfile.Save(Me.ZipFileName)
                         Thread.Sleep(500)
+                        _item.Attachments.Add(Me.ZipFileName)
+                        Thread.Sleep(500)
                     End If
-                    _item.Attachments.Add(Me.ZipFileName)
-                    Thread.Sleep(500)
 
                     For Each currentFile As String In FilesList
                         If File.Exists(currentFile) Then

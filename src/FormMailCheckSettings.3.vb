@@ -41,7 +41,7 @@ Partial Public Class FormMailCheckSettings
        End Sub
 
        Private Sub ClearDataFolder(ByVal o As System.Object, ByVal s As System.EventArgs) Handles ButtonClearFolder.Click
-           ' Any error silently stops deleting, and files already deleted stay deleted.
+           ' Any error stops deleting and is shown; files already deleted stay deleted.
            Try
                If MessageBox.Show(String.Format("All the files in folder {0} will be deleted along with the Subfolders. Are you sure, you want to empty the folder?", Path.Combine(Globle.DataFolder, "Backup")), "Clear Backup folder", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
 
@@ -56,7 +56,7 @@ Partial Public Class FormMailCheckSettings
                End If
 
            Catch ex As Exception
-
+               Globle.ShowMessage("", ex, False)
            End Try
        End Sub
 

@@ -151,12 +151,14 @@ Public Class Globle
         Try
             Dim formatNoPassword As String
             Dim formatPassword As String
+            ' -@ makes zip read the names to add from standard input, where the list file is
+            ' passed below; -j, without KeepDirectories, stores bare file names.
             If KeepDirectories Then
-                formatNoPassword = "-j -p ""{3}"" ""{1}"" ""{2}"" "
-                formatPassword = "-p ""{3}"" ""{1}"" ""{2}"" "
+                formatNoPassword = "-{0} ""{1}"" -@"
+                formatPassword = "-{0} -p ""{3}"" ""{1}"" -@"
             Else
-                formatNoPassword = "-j -p ""{3}"" ""{1}"" ""{2}"" "
-                formatPassword = "-p ""{3}"" ""{1}"" ""{2}"" "
+                formatNoPassword = "-{0} -j ""{1}"" -@"
+                formatPassword = "-{0} -j -p ""{3}"" ""{1}"" -@"
             End If
             Dim zipCmd As String = System.IO.Path.Combine(DllFolder, "zip.exe")
             Dim FileListPath As String = System.IO.Path.Combine(DataFolder, "zipfiles.txt")
@@ -182,12 +184,18 @@ Public Class Globle
 
             Dim processInfo = New System.Diagnostics.ProcessStartInfo()
             processInfo.FileName = zipCmd
+            processInfo.UseShellExecute = False
+            processInfo.RedirectStandardInput = True
             If password <> "" Then
                 processInfo.Arguments = String.Format(formatPassword, zipType, targetCompressName, FileListPath, password)
             Else
                 processInfo.Arguments = String.Format(formatNoPassword, zipType, targetCompressName, FileListPath)
             End If
-            Process.Start(processInfo).WaitForExit()
+            Using zipProcess As Process = Process.Start(processInfo)
+                zipProcess.StandardInput.Write(File.ReadAllText(FileListPath, Encoding.UTF8))
+                zipProcess.StandardInput.Close()
+                zipProcess.WaitForExit()
+            End Using
         Catch ex As Exception '' 何かエラーが発生したら表示して終了
             '' ＜エラー表示＞
             ShowMessage(ex.Message, ex)

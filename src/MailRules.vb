@@ -116,7 +116,7 @@ If InNode.InnerText <> "" Then
 		' Only Columns(0) is filled from the element text. Every later column
 		' comes from the attribute of the same name, e.g. <d
 		' FullDomain="x.com">x</d> gives Domain "x", FullDomain "x.com".
-		row1(Columns(j)) = IIf(InNode.Attributes(Columns(j)) Is Nothing, "", InNode.Attributes(Columns(j)).Value)
+		row1(Columns(j)) = If(InNode.Attributes(Columns(j)) Is Nothing, "", InNode.Attributes(Columns(j)).Value)
 	Next
 	OutputDataTable.Rows.Add(row1)
 End If

@@ -203,6 +203,7 @@ Public Class RandomPassword
             End If
         Next i
 
+        rng.Dispose()
         ' Convert password characters into a string and return the result.
         Return New [String](password)
     End Function

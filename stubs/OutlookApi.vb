@@ -40,8 +40,13 @@ Namespace NetOffice.OutlookApi
             List.Remove(value)
         End Sub
 
-        Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
-            Return List.ToList().GetEnumerator()
+        ''' <summary>Walks the live list by index, as Outlook does: removing an item during the walk skips the next one.</summary>
+        Public Iterator Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+            Dim index As Integer = 0
+            While index < List.Count
+                Yield List(index)
+                index += 1
+            End While
         End Function
 
         Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Security.Cryptography
 Imports Microsoft.Win32
 Imports NetOffice.OutlookApi
 Imports NetOffice.OutlookApi.Enums
@@ -74,7 +75,7 @@ Public Class SendCheckTests
         Connect(New Application())
         Globle.mailRules = New MailRules(Globle.MailCheckSettingXml)
         Registry.CurrentUser.DeleteSubKeyTree("Software\OutlookNoMissAddin\CompressPassword", False)
-        Dim mail = Attach(NewMail(New Application(), "To hanako@partner.example"), "offer.txt", "photo.png")
+        Dim mail = Attach(NewMail(New Application(), "To hanako@partner.example"), "offer.txt", "terms.txt", "photo.png")
         Using dialogs As New Dialogs() With {.OnModal = Sub(f)
                                                             Dim d = DirectCast(f, DialogCompress)
                                                             d.TextBoxZipFileName.Text = "docs"
@@ -90,18 +91,53 @@ Public Class SendCheckTests
             Dim zip = Path.Combine(Globle.DataFolder, "Data", "docs.xlsm")
             Assert.Equal({"photo.png", "docs.xlsm"}, mail.Attachments.Select(Function(a) a.DisplayName))
             Using archive = Ionic.Zip.ZipFile.Read(zip)
-                Assert.Equal("offer.txt", archive.Single().FileName)
-                Assert.Equal(password <> "", archive.Single().UsesEncryption)
+                Assert.Equal({"offer.txt", "terms.txt"}, archive.Select(Function(e) e.FileName))
+                Assert.All(archive, Sub(e) Assert.Equal(password <> "", e.UsesEncryption))
             End Using
             Dim notes = Path.Combine(Globle.DataFolder, "Temp", "zipFiles.txt")
+            Dim stored = Registry.CurrentUser.OpenSubKey("Software\OutlookNoMissAddin\CompressPassword").GetValue("ZipPassword")
             If password = "" Then
                 Assert.False(IO.File.Exists(notes))
                 Assert.False(form.CheckBoxCreatePasswordEmail.Visible)
+                Assert.Null(stored)
             Else
                 Assert.Equal({zip, password}, IO.File.ReadAllLines(notes))
                 Assert.True(form.CheckBoxCreatePasswordEmail.Checked)
+                ' The typed password is kept encrypted for the user, not as text.
+                Assert.Equal(password, Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(DirectCast(stored, Byte()), Nothing, DataProtectionScope.CurrentUser)))
             End If
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CompressZipHandsTheListedFilesToZipWithTheLevelAndDirectoriesAsked()
+        Dim folder = UseNewDataFolder()
+        Dim files = {Path.Combine(folder, "a", "one.txt"), Path.Combine(folder, "b", "two.txt")}
+        For Each f In files
+            Directory.CreateDirectory(Path.GetDirectoryName(f))
+            File.WriteAllText(f, "text of " & f)
+        Next
+        ' zip.exe is looked for beside the add-in; Debian's zip plays it.
+        Dim dllFolder = Globle.DllFolder
+        Process.Start("ln", String.Format("-s /usr/bin/zip ""{0}""", Path.Combine(folder, "zip.exe"))).WaitForExit()
+        Globle.DllFolder = folder
+        Using dialogs As New Dialogs()
+            Dim flat = Path.Combine(folder, "flat.zip")
+            Assert.True(Globle.CompressZip(files.ToList(), flat, "0", ""))
+            Using archive = Ionic.Zip.ZipFile.Read(flat)
+                Assert.Equal({"one.txt", "two.txt"}, archive.Select(Function(e) e.FileName))
+                Assert.All(archive, Sub(e) Assert.Equal(Ionic.Zip.CompressionMethod.None, e.CompressionMethod))
+            End Using
+
+            Dim kept = Path.Combine(folder, "kept.zip")
+            Assert.True(Globle.CompressZip(files.ToList(), kept, "9", "", True))
+            Dim inZip = Function(p As String) p.TrimStart("/"c)
+            Using archive = Ionic.Zip.ZipFile.Read(kept)
+                Assert.Equal({inZip(Path.GetDirectoryName(files(0))) & "/", inZip(files(0)), inZip(Path.GetDirectoryName(files(1))) & "/", inZip(files(1))}, archive.Select(Function(e) e.FileName))
+            End Using
+            Assert.Empty(dialogs.Texts)
+        End Using
+        Globle.DllFolder = dllFolder
     End Sub
 
     <Fact>
@@ -189,7 +225,18 @@ Public Class SendCheckTests
         Dim other As New DialogNewMailItem With {.TemplatePathKey = Helper.N.新建邮件模板}
         other.Show()
         Assert.Equal({"Project kickoff"}, other.ListBoxTemplate.Items.Cast(Of String)())
-        other.Close()
+
+        ' A folder that is gone empties the list; a double-click on nothing then keeps the dialog
+        ' open, while Enter accepts it without a template.
+        Using dialogs As New Dialogs()
+            GetType(DialogNewMailItem).GetMethod("Render", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(other, {Path.Combine(Globle.DataFolder, "gone")})
+            Assert.Empty(other.ListBoxTemplate.Items)
+            GetType(ListBox).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(other.ListBoxTemplate, {EventArgs.Empty})
+            Assert.Equal({DialogResult.None, True}, {other.DialogResult, CObj(other.Visible)})
+            GetType(Form).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(other, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({"OK", ""}, {other.DialogResult.ToString(), other.SelectedTemplatePath})
+            Assert.Equal(2, dialogs.Texts.Count)
+        End Using
     End Sub
 
     <Fact>

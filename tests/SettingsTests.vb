@@ -61,6 +61,20 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub ARowWithoutAnOptionalAttributeShowsItEmpty()
+        UseNewDataFolder()
+        Connect(New NetOffice.OutlookApi.Application())
+        Dim text = File.ReadAllText(Globle.MailCheckSettingXml)
+        File.WriteAllText(Globle.MailCheckSettingXml, text.Replace("<domain level=""Example Inc."" name="""">", "<domain name="""">"))
+        Using dialogs As New Dialogs()
+            Dim form As New FormMailCheckSettings(Globle.MailCheckSettingXml)
+            form.Show()
+            Assert.Equal("example.com;;", Shown(form)(0))
+            Assert.Empty(dialogs.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AMaxSizeThatIsNotANumberIsRefusedAndTheFileStays()
         Using dialogs As New Dialogs()
             Dim form = OpenInstalled()
