@@ -59,11 +59,15 @@ Partial Public Class Addin
                     End If
                 End If
                 If domain.Item(3) = ConstHelper.isKey.No AndAlso action.Address <> "" Then
-                    Dim ov As String = New System.Net.Mail.MailAddress(action.Address).Host
-                    If Not ov Is Nothing AndAlso Not domainslist.Contains(ov.ToLower()) Then
-                        domainslist.Add(ov.ToLower())
-                    End If
+                    ' A directory address is not in mail form and has no host to add.
+                    Try
+                        Dim ov As String = New System.Net.Mail.MailAddress(action.Address).Host
+                        If Not ov Is Nothing AndAlso Not domainslist.Contains(ov.ToLower()) Then
+                            domainslist.Add(ov.ToLower())
+                        End If
+                    Catch ex As Exception
 
+                    End Try
                 End If
                 domain.Item(5) = False
                 Try
@@ -179,10 +183,9 @@ Partial Public Class Addin
                         End Try
                         Domains.Rows.Add(domain)
                     Else
-                        For Each item As NetOffice.OutlookApi.AddressEntry In acm.GetMemberOfList()
-                            If item.AddressEntryUserType = OlAddressEntryUserType.olExchangeDistributionListAddressEntry Then
-                                GetActionsData(Domains, CType(item, NetOffice.OutlookApi.AddressEntry), internalNumber, emailNumber, allNumber, lxr, domainslist, IsDual)
-                            End If
+                        ' A list's rows are its members', each checked and counted on its own.
+                        For Each item As NetOffice.OutlookApi.AddressEntry In action.Members
+                            GetActionsData(Domains, CType(item, NetOffice.OutlookApi.AddressEntry), internalNumber, emailNumber, allNumber, lxr, domainslist, IsDual)
                         Next
                     End If
                 Else
@@ -249,7 +252,7 @@ Partial Public Class Addin
 
         Try
             If Not s Is Nothing AndAlso Not s = "" Then
-                Dim list As String() = s.Trim.Replace("　", "").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" ", "　", ".", ",")
+                Dim list As String() = s.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" ", "　", ".", ",")
                 If list.Length > 0 Then
                     If Globle.isHankaku(s) = True Then
                         Return list(0)
@@ -270,7 +273,7 @@ Partial Public Class Addin
         Try
 
             If Not s Is Nothing AndAlso Not s = "" Then
-                Dim list As String() = s.Trim.Replace("　", "").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" "c, "　"c, ","c)
+                Dim list As String() = s.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" "c, "　"c, ","c)
                 If list.Length > 0 Then
                     If Globle.isHankaku(s) = True Then
                         Return list(list.Length - 1)

@@ -29,7 +29,9 @@ Partial Public Class Addin
         Dim addresses As New List(Of String())
         If Not String.IsNullOrEmpty(mail.SenderEmailAddress) Then addresses.Add({mail.SenderEmailAddress.Replace("<", ""), mail.SenderName})
         For Each recipient As Recipient In mail.Recipients
-            addresses.Add({recipient.Address, recipient.Name})
+            ' An Exchange recipient is added with its SMTP address, as in the selection's loop.
+            Dim exchangeUser As ExchangeUser = recipient.AddressEntry?.GetExchangeUser()
+            addresses.Add({If(exchangeUser Is Nothing, recipient.Address, exchangeUser.PrimarySmtpAddress), recipient.Name})
         Next
 
         Dim count As Integer = 0

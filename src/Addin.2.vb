@@ -101,7 +101,11 @@ Partial Public Class Addin
                                         ' resolved Exchange user.
                                         If item.SenderEmailType.ToUpper = "EX" Then
 
-                                            Dim exch_user As ExchangeUser = ol_name_space.CreateRecipient(mail_item.SenderEmailAddress).AddressEntry.GetExchangeUser()
+                                            ' A sender that no longer resolves to an Exchange user,
+                                            ' such as a distribution list, has no SMTP address to
+                                            ' add: the mail is passed over and the rest go on.
+                                            Dim exch_user As ExchangeUser = ol_name_space.CreateRecipient(mail_item.SenderEmailAddress).AddressEntry?.GetExchangeUser()
+                                            If exch_user Is Nothing Then Continue For
 
                                             primary_smtp_address = exch_user.PrimarySmtpAddress
                                             first_name = exch_user.FirstName
@@ -204,6 +208,10 @@ Partial Public Class Addin
 
                                             Dim recipient As NetOffice.OutlookApi.Recipient = recipients.Item(i)
                                             primary_smtp_address = recipient.Address
+                                            ' An Exchange recipient's address is its directory
+                                            ' address; the contact gets its SMTP address.
+                                            Dim exchange_user As ExchangeUser = recipient.AddressEntry?.GetExchangeUser()
+                                            If exchange_user IsNot Nothing Then primary_smtp_address = exchange_user.PrimarySmtpAddress
 
                                             Dim strPattern As String = " |　|,"
                                             Dim objRegex As New System.Text.RegularExpressions.Regex(strPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
@@ -322,8 +330,8 @@ Partial Public Class Addin
     End Sub
 
     ''' <summary>
-    ''' Returns the first contact in the default Contacts folder whose chosen address contains the
-    ''' given text, or Nothing if none matches. Type 1 checks Email1, type 2 checks Email2, and any
+    ''' Returns the first contact in the default Contacts folder whose chosen address is the given
+    ''' address, or Nothing if none matches. Type 1 checks Email1, type 2 checks Email2, and any
     ''' other value checks Email3.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -335,20 +343,20 @@ Partial Public Class Addin
             If TypeOf (item) Is NetOffice.OutlookApi.ContactItem Then
                 If type = 1 Then
                     ' A contact with no address in the chosen slot is skipped rather than failing
-                    ' on Contains.
+                    ' on Equals.
                     If item.Email1Address Is Nothing Then
                         Continue For
-                    ElseIf item.Email1Address.Contains(mail) Then
+                    ElseIf item.Email1Address.Equals(mail) Then
                         Return CType(item, NetOffice.OutlookApi.ContactItem)
                     End If
                 ElseIf type = 2 Then
                     If item.Email2Address Is Nothing Then
                         Continue For
-                    ElseIf item.Email2Address.Contains(mail) Then
+                    ElseIf item.Email2Address.Equals(mail) Then
                         Return CType(item, NetOffice.OutlookApi.ContactItem)
                     End If
                 Else
-                    If item.Email3Address IsNot Nothing AndAlso item.Email3Address.Contains(mail) Then
+                    If item.Email3Address IsNot Nothing AndAlso item.Email3Address.Equals(mail) Then
                         Return CType(item, NetOffice.OutlookApi.ContactItem)
                     End If
                 End If

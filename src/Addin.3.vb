@@ -20,7 +20,9 @@ Partial Public Class Addin
         Dim mailItem = TryCast(o.CurrentItem, MailItem)
 
         ''https://msdn.microsoft.com/en-us/library/office/ff861581(v=office.15).aspx
-        _lastCheckTime = File.GetLastWriteTime(MailCheckSettingXml)
+        ' Only the first call sets the baseline; later ones compare against the write time the
+        ' rules were last loaded from.
+        If _lastCheckTime = Date.MinValue Then _lastCheckTime = File.GetLastWriteTime(MailCheckSettingXml)
 
         If mailItem IsNot Nothing Then
 
@@ -130,9 +132,9 @@ Partial Public Class Addin
 
                     End If
 
-                    ' _lastCheckTime was set from this file when the method started, so this
-                    ' reload happens only if the settings dialog above saved the file during this
-                    ' call.
+                    ' _lastCheckTime holds the write time of the file the rules were last loaded
+                    ' from, so a file saved since then, by the settings dialog above or between two
+                    ' calls, is loaded again.
                     If _lastCheckTime < File.GetLastWriteTime(MailCheckSettingXml) Then
                         mailRules = New MailRules(MailCheckSettingXml)
                         _lastCheckTime = File.GetLastWriteTime(MailCheckSettingXml)
@@ -319,6 +321,11 @@ Partial Public Class Addin
                                     Dim mailItemRecipients = mailItem.Recipients
                                     Dim addedCount As Integer
                                     AddRecipients(mailItemRecipients, finalTo, finalCc, finalBcc, addedCount)
+                                    ' The template's To recipients decide the outer mail as the
+                                    ' mail's own did: no domain or address rule matches one.
+                                    For Each templateTo As Recipient In mailItem.Recipients
+                                        If templateTo.Type = OlMailRecipientType.olTo AndAlso mailRules.DomainsCheck AndAlso Not mailRules.Domains.Any(Function(domain) templateTo.Address.ToLower Like $"*@*{domain}*") AndAlso Not (mailRules.EmailsCheck AndAlso mailRules.Emails.Contains(templateTo.Address.ToLower)) Then isOuterMail = True
+                                    Next
                                     AddRecipientData(mailItem, hashArray)
                                 End If
 
@@ -409,11 +416,10 @@ Partial Public Class Addin
                                 End If
 
                                 ' Every path is checked before any is attached, so one missing
-                                ' file means none are attached. A trailing ";" yields an empty
-                                ' path, which fails this test. The subject and CC/BCC changes made
-                                ' above stay in place.
+                                ' file means none are attached. A trailing ";" adds no empty
+                                ' path. The subject and CC/BCC changes made above stay in place.
                                 If Not finalAttachments = "" And Not finalAttachments.Trim() = "" Then
-                                    Dim files As String() = finalAttachments.Split(";"c)
+                                    Dim files As String() = finalAttachments.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
                                     For Each file1 In files
                                         If Not File.Exists(file1.Trim()) Then
                                             ShowMessage(String.Format(G.找不到邮件模板文件, file1), Nothing, False)

@@ -160,7 +160,7 @@ Partial Public Class Addin
                             replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
                             Exit For
                         ElseIf (CallByName(o, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
-                            If (attachmentTargetSize = 0) Then
+                            If (CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5286), checkKeyword))
                             Else
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5478), checkKeyword))
@@ -395,13 +395,13 @@ Partial Public Class Addin
                     End If
                 Next
                 If (greetingCount = 0) Then
-                    ' pos is shared by every keyword in both title lists and never reset, so each
-                    ' later keyword is only searched after the last match of the earlier ones.
+                    ' pos starts again at 0 for each keyword in both title lists.
                     ' Title keywords must be non-empty: an empty one matches at every position,
                     ' and once pos passes the end, IndexOf throws into the outer handler.
                     Dim pos As Integer = 0
                     If (mailRules.OuterTitlesCheck) Then
                         For Each checkKey As String In mailRules.OuterTitles
+                            pos = 0
                             While headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) >= 0
                                 greetingCount += 1
                                 pos = headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) + 1
@@ -410,6 +410,7 @@ Partial Public Class Addin
                     End If
                     If (mailRules.InnerTitlesCheck) Then
                         For Each checkKey As String In mailRules.InnerTitles
+                            pos = 0
                             While headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) >= 0
                                 greetingCount += 1
                                 pos = headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) + 1
@@ -769,11 +770,10 @@ Partial Public Class Addin
                 splitTable.Columns(StringLookup.GetString(5006)).SetOrdinal(9)
                 splitTable.Columns(StringLookup.GetString(5030)).SetOrdinal(10)
                 frm.DataGridViewEmails.DataSource = splitTable
-                If frm.ShowDialog() = DialogResult.OK Then
-                    splitTable.Dispose()
-                    If frm IsNot Nothing Then
-                        frm.Dispose()
-                    End If
+                frm.ShowDialog()
+                splitTable.Dispose()
+                If frm IsNot Nothing Then
+                    frm.Dispose()
                 End If
                 ' s is set on this path whatever the split dialog returns, so this handler never
                 ' releases the original item.

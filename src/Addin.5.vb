@@ -141,7 +141,7 @@ Partial Public Class Addin
                         If _attachment <> "" And _attachment.Trim() <> "" Then
                             ' Every path is checked before any is added, so one missing file adds
                             ' no attachments and opens the template in the editor instead.
-                            Dim attaStrs As String() = _attachment.Split(New Char() {";"c})
+                            Dim attaStrs As String() = _attachment.Split(New Char() {";"c}).Select(Function(attaStr) attaStr.Trim()).Where(Function(attaStr) attaStr <> "").ToArray()
                             For Each attaStr In attaStrs
                                 If File.Exists(attaStr) = False Then
                                     Globle.ShowMessage(String.Format(My.Resources.message_file_is_missing, attaStr), Nothing, False)
@@ -446,7 +446,7 @@ Partial Public Class Addin
 
             subkey.Close()
 
-            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\{" + type.GUID.ToString().ToUpper() + "}\Control")
+            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\{" + type.GUID.ToString().ToUpper() + "}\Control").Close()
 
         Catch ex As Exception
             Dim errorInfo As String = String.Format(My.Resources.message_insert_template_error_detail, ex.Message, Environment.NewLine)

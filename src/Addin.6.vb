@@ -71,9 +71,10 @@ Partial Public Class Addin
     Private Function IsEncryptedZip(zipFileName As String) As Boolean
         Using oFile As ZipFile = ZipFile.Read(zipFileName)
             For Each item As ZipEntry In oFile
-                ' Only the first entry decides: the archive counts as encrypted when its first
-                ' entry uses encryption, even if later entries do not. An archive with no entries
-                ' returns False.
+                ' Only the first file entry decides: the archive counts as encrypted when it uses
+                ' encryption, even if later entries do not. Folder entries carry no data and are
+                ' never encrypted, so they are passed over. An archive with no files returns False.
+                If item.IsDirectory Then Continue For
                 Return item.UsesEncryption
             Next
         End Using
@@ -139,10 +140,10 @@ Partial Public Class Addin
                     table.Rows.Add(pRow)
                     Continue While
                 ElseIf (All Is Nothing) Then
-                    ' Entries with no members go to FillRecipientRow unless their type is "smtp".
-                    ' Those go to FillExchangeRecipientRow, which can push more entries onto the
-                    ' queue.
-                    If olEntry.Type.ToLower <> "smtp" Then
+                    ' Entries with no members go to FillRecipientRow when their type is "smtp".
+                    ' Directory entries go to FillExchangeRecipientRow, which can push more entries
+                    ' onto the queue.
+                    If olEntry.Type.ToLower = "smtp" Then
                         Dim pRow As DataRow = table.NewRow
                         Me.FillRecipientRow(olEntry, mAddressRecipient.Type, mToAddressCount, mCcAddressCount, mBccAddressCount, domains, mNotExchangeServer, pRow)
                         table.Rows.Add(pRow)

@@ -289,7 +289,9 @@ Partial Public Class Addin
         ' defaultValue is returned. The result is an Object and keeps the stored registry type.
         Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(StringResources.StringLookup.GetString(12718), True)
         If Not (key Is Nothing) Then
-            Return key.GetValue(name, defaultValue)
+            Using key
+                Return key.GetValue(name, defaultValue)
+            End Using
         Else
             Return defaultValue
         End If

@@ -70,7 +70,7 @@ Partial Public Class Addin
             ' Values are written only when the key is first created. On later starts, any edits to
             ' LoadBehavior or the names are left as they are.
             If Nothing Is keyOutlookAddin Then
-                Registry.CurrentUser.CreateSubKey(OfficeAddinsKeyPath & AddinName)
+                Registry.CurrentUser.CreateSubKey(OfficeAddinsKeyPath & AddinName).Close()
 
                 keyOutlookAddin = Registry.CurrentUser.OpenSubKey(OfficeAddinsKeyPath & AddinName, True)
 

@@ -22,18 +22,23 @@ Public Class ContactsTests
     Public Sub SelectedMailsAddSendersAndRecipientsWithNamesSplit()
         Dim host As New Application()
         host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Jiro Sato", .Address = "/o=ex/cn=jiro", .PrimarySmtpAddress = "jiro@example.com", .FirstName = "Jiro", .LastName = "Sato"})
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Mike Brown", .Address = "/o=ex/cn=mike", .PrimarySmtpAddress = "mike@b.example"})
+        ' A contact whose address only contains a sender's is another person.
+        AddContact(host, "xtaro@a.example")
+        ' A sender no longer in the directory is passed over; the mails after it still count.
         Dim addin = Select_(host,
                             Received(host, "Taro Yamada", "taro@a.example", "山田 花子 <hanako@b.example>", "Yamada,Taro <yt@b.example>"),
                             Received(host, "鈴木　一郎", "ichiro@c.example"),
-                            Received(host, "Jiro Sato", "/o=ex/cn=jiro"))
+                            Received(host, "Gone", "/o=ex/cn=gone"),
+                            Received(host, "Jiro Sato", "/o=ex/cn=jiro", "Mike Brown </o=ex/cn=mike>"))
 
         Using dialogs As New Dialogs()
             addin.OnAction(New RibbonControl(Buttons.RiboonAddinOfficeNN))
-            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 5)}, dialogs.Texts)
+            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 6)}, dialogs.Texts)
         End Using
 
         Dim names = Contacts(host).Select(Function(c) String.Join("|", c.Email1Address, c.FirstName, c.LastName)).ToList()
-        Assert.Equal({"taro@a.example|Taro|Yamada", "hanako@b.example|花子|山田", "yt@b.example|Yamada|Taro", "ichiro@c.example|一郎|鈴木", "jiro@example.com|Jiro|Sato"}, names)
+        Assert.Equal({"xtaro@a.example||Existing", "taro@a.example|Taro|Yamada", "hanako@b.example|花子|山田", "yt@b.example|Yamada|Taro", "ichiro@c.example|一郎|鈴木", "jiro@example.com|Jiro|Sato", "mike@b.example|Mike|Brown"}, names)
     End Sub
 
     <Theory>
@@ -83,15 +88,16 @@ Public Class ContactsTests
     <Fact>
     Public Sub ButtonMakeContactsAddsTheOpenMailsAddresses()
         Dim host As New Application()
-        Dim mail = Received(host, "Taro Yamada", "taro@a.example", "Mike Brown <mike@b.example>")
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Jiro Sato", .Address = "/o=ex/cn=jiro", .PrimarySmtpAddress = "jiro@example.com"})
+        Dim mail = Received(host, "Taro Yamada", "taro@a.example", "Mike Brown <mike@b.example>", "Jiro Sato </o=ex/cn=jiro>")
         host.Inspectors.Open(mail)
         Dim addin = Select_(host)
 
         Using dialogs As New Dialogs()
             addin.OnAction(New RibbonControl(Buttons.ButtonMakeContacts))
-            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 2)}, dialogs.Texts)
+            Assert.Equal({String.Format(Resource("MailAddressAddedToContact"), 3)}, dialogs.Texts)
         End Using
-        Assert.Equal({"taro@a.example|Taro|Yamada", "mike@b.example|Mike|Brown"}, Contacts(host).Select(Function(c) String.Join("|", c.Email1Address, c.FirstName, c.LastName)))
+        Assert.Equal({"taro@a.example|Taro|Yamada", "mike@b.example|Mike|Brown", "jiro@example.com|Jiro|Sato"}, Contacts(host).Select(Function(c) String.Join("|", c.Email1Address, c.FirstName, c.LastName)))
     End Sub
 
 End Class

@@ -50,6 +50,18 @@ Public Class SendCheckTests
         GetType(Addin).GetMethod("CollectRecipients", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Addin(), args)
         Assert.Equal({"To|外部", "Cc|内部"}, table.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(3)))
 
+        ' With the Exchange lookup on, an internet address keeps its own address and an Exchange
+        ' user is checked with its SMTP address.
+        Globle.mailRules.CheckExchangeServerMailAddress = True
+        Dim host As New Application()
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Jiro Sato", .Address = "/o=ex/cn=jiro", .PrimarySmtpAddress = "jiro@example.com"})
+        Dim lookedUp As New DataTable()
+        Array.ForEach(RecipientColumns, Sub(c) lookedUp.Columns.Add(c))
+        Using New Dialogs()
+            GetType(Addin).GetMethod("CollectRecipients", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Addin(), {NewMail(host, "To hanako@partner.example", "Cc jiro@example.com").Recipients, lookedUp, 0, 0, 0, New HashSet(Of String), False})
+        End Using
+        Assert.Equal({"hanako@partner.example|外部", "jiro@example.com|内部"}, lookedUp.Rows.Cast(Of DataRow)().Select(Function(r) r(2) & "|" & r(3)))
+
         Using dialogs As New Dialogs()
             Dim form = ResultForm(mail, table)
             form.Show()
@@ -245,6 +257,41 @@ Public Class SendCheckTests
         Assert.Equal({True, True, True, False, False}, {"a.7z", "b.ZIPX", "c.tar.Z", "d.docx", "noextension"}.Select(Function(n) addin.IsArchive(n)))
         Assert.Equal({True, True, False}, {"a.zip", "b.Zipx", "c.rar"}.Select(Function(n) addin.IsZip(n)))
         Assert.Equal({True, False}, {"Scan.PDF", "scan.pdf.txt"}.Select(Function(n) Globle.IsExcluded(n, New List(Of String) From {"*.pdf"})))
+
+        ' A folder entry ahead of the encrypted files does not decide.
+        Dim zip = Path.Combine(UseNewDataFolder() & ".zip")
+        Using archive As New Ionic.Zip.ZipFile()
+            archive.AddDirectoryByName("docs")
+            archive.Password = "pw"
+            archive.AddEntry("docs/offer.txt", "secret")
+            archive.Save(zip)
+        End Using
+        Assert.True(CBool(GetType(Addin).GetMethod("IsEncryptedZip", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(addin, {zip})))
+    End Sub
+
+    <Fact>
+    Public Sub ActionsDataKeepsDirectoryAddressesAndChecksAListsMembers()
+        UseNewDataFolder()
+        Connect(New Application())
+        Globle.mailRules = New MailRules(Globle.MailCheckSettingXml) With {.CheckExchangeServerMailAddress = True}
+        Dim host As New Application()
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Sales", .Address = "/o=ex/cn=sales", .PrimarySmtpAddress = "sales@example.com", .AddressEntryUserType = OlAddressEntryUserType.olExchangeDistributionListAddressEntry})
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Jiro Sato", .Address = "/o=ex/cn=jiro", .PrimarySmtpAddress = "jiro@example.com"})
+        host.Session.ExchangeUsers.Add(New ExchangeUser With {.Name = "Mike Brown", .Address = "/o=ex/cn=mike", .PrimarySmtpAddress = "mike@partner.example"})
+        Dim table As New DataTable()
+        Array.ForEach(RecipientColumns, Sub(c) table.Columns.Add(c))
+        Dim domains As New HashSet(Of String)
+        Dim actionsData = Sub(entry As AddressEntry)
+                              Dim args As Object() = {table, entry, 0, 0, 0, "1", domains, False}
+                              GetType(Addin).GetMethod("GetActionsData", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Addin(), args)
+                          End Sub
+
+        actionsData(New AddressEntry(host.Session) With {.Type = "EX", .Name = "Old box", .Address = "/o=ex/cn=oldbox"})
+        actionsData(New AddressEntry(host.Session) With {.Name = "Sales", .Address = "sales@example.com",
+                    .Members = New List(Of AddressEntry) From {New AddressEntry(host.Session) With {.Address = "jiro@example.com"}, New AddressEntry(host.Session) With {.Address = "mike@partner.example"}}})
+
+        Assert.Equal({"Old box|/o=ex/cn=oldbox", "Jiro Sato|jiro@example.com", "Mike Brown|mike@partner.example"}, table.Rows.Cast(Of DataRow)().Select(Function(r) r(1) & "|" & r(2)))
+        Assert.Equal({"partner.example"}, domains)
     End Sub
 
     <Fact>

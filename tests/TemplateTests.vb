@@ -80,6 +80,23 @@ Public Class TemplateTests
         addin.OnDynamicAction(Button(addin, RibbonControlIds.summary_template_dynamic_menu_item_button, "Meeting request"))
         Assert.Equal({"1 hanako@partner.example", "2 jiro@example.com"}, _mail.Recipients.Select(Function(r) r.Type & " " & r.Address))
         Assert.Equal("Mine", _mail.Subject)
+
+        ' Spaces around a path and a separator at the end are no missing file.
+        addin = Start()
+        Dim priceList = Path.Combine(ConfigsFolder, "Attachments", "Price list.txt")
+        File.WriteAllText(Path.Combine(Globle.OutlookTemplateFolder, "Spaced.xml"), "<config><attachments> " & priceList & " ;</attachments></config>")
+        Using dialogs As New Dialogs()
+            addin.OnDynamicAction(Button(addin, RibbonControlIds.summary_template_dynamic_menu_item_button, "Spaced"))
+            Assert.Empty(dialogs.Texts)
+        End Using
+        Assert.Equal("Price list.txt", _mail.Attachments.Single().DisplayName)
+    End Sub
+
+    <Fact>
+    Public Sub FullWidthNamesSplitAtTheFullWidthSpace()
+        Dim addin As New Addin()
+        Dim name = Function(method As String, fullName As String) CStr(GetType(Addin).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(addin, {fullName}))
+        Assert.Equal({"山田", "太郎"}, {name("ExtractGivenName", "山田　太郎"), name("ExtractFamilyName", "山田　太郎")})
     End Sub
 
     <Fact>

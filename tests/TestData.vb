@@ -41,7 +41,9 @@ Public Module Mails
         mail.SenderEmailType = If(senderAddress.StartsWith("/o="), "EX", "SMTP")
         For Each r In recipients
             Dim parts = r.Split("<"c)
-            mail.Recipients.Add(parts(1).TrimEnd(">"c)).Name = parts(0).Trim()
+            Dim recipient = mail.Recipients.Add(parts(1).TrimEnd(">"c))
+            recipient.Resolve()
+            recipient.Name = parts(0).Trim()
         Next
         Return mail
     End Function
