@@ -151,8 +151,8 @@ Public Class Globle
         Try
             Dim formatNoPassword As String
             Dim formatPassword As String
-            ' -@ makes zip read the names to add from standard input, where the list file is
-            ' passed below; -j, without KeepDirectories, stores bare file names.
+            ' -@ makes zip read the names to add from standard input, where the list written to
+            ' the file is passed below; -j, without KeepDirectories, stores bare file names.
             If KeepDirectories Then
                 formatNoPassword = "-{0} ""{1}"" -@"
                 formatPassword = "-{0} -p ""{3}"" ""{1}"" -@"
@@ -192,7 +192,7 @@ Public Class Globle
                 processInfo.Arguments = String.Format(formatNoPassword, zipType, targetCompressName, FileListPath)
             End If
             Using zipProcess As Process = Process.Start(processInfo)
-                zipProcess.StandardInput.Write(File.ReadAllText(FileListPath, Encoding.UTF8))
+                zipProcess.StandardInput.Write(sb.ToString())
                 zipProcess.StandardInput.Close()
                 zipProcess.WaitForExit()
             End Using
