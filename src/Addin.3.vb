@@ -419,7 +419,7 @@ Partial Public Class Addin
                                 ' file means none are attached. A trailing ";" adds no empty
                                 ' path. The subject and CC/BCC changes made above stay in place.
                                 If Not finalAttachments = "" And Not finalAttachments.Trim() = "" Then
-                                    Dim files As String() = finalAttachments.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+                                    Dim files As String() = finalAttachments.Split(New Char() {";"c}).Select(Function(entry) entry.Trim()).Where(Function(entry) entry <> "").ToArray()
                                     For Each file1 In files
                                         If Not File.Exists(file1.Trim()) Then
                                             ShowMessage(String.Format(G.找不到邮件模板文件, file1), Nothing, False)
