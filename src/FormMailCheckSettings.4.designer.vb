@@ -1,4 +1,0 @@
-Partial Class FormMailCheckSettings
-    Inherits System.Windows.Forms.Form
-
-End Class
