@@ -13,22 +13,22 @@ Partial Public Class Addin
     ''' <summary>
     ''' 送信前のメールチェック処理です。
     ''' </summary>
-    ''' <param name="o"></param>
-    ''' <param name="s"></param>
+    ''' <param name="item"></param>
+    ''' <param name="cancel"></param>
     ''' <remarks></remarks>
-    Private Sub CheckOutgoingMail(ByVal o As Object, ByRef s As Boolean)
-        ' s stays as the caller passed it on the OK path unless a prompt below is declined.
+    Private Sub CheckOutgoingMail(ByVal item As Object, ByRef cancel As Boolean)
+        ' cancel stays as the caller passed it on the OK path unless a prompt below is declined.
         ' Closing the dialog, the split path and a declined prompt all set it to True.
         Try
-            If TypeOf o Is OL.MailItem = False Then
+            If TypeOf item Is OL.MailItem = False Then
                 Return
             End If
 
             ' An item that already carries the entry named by 4736 skips every check and the
-            ' dialog, and s is left as passed in. The same entry is looked up and deleted at the
+            ' dialog, and cancel is left as passed in. The same entry is looked up and deleted at the
             ' end of a normal pass.
-            If CallByName(CallByName(o, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)) IsNot Nothing Then
-                CallByName(CallByName(CallByName(o, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)), StringLookup.GetString(4786), CallType.Method)
+            If CallByName(CallByName(item, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)) IsNot Nothing Then
+                CallByName(CallByName(CallByName(item, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)), StringLookup.GetString(4786), CallType.Method)
                 Return
             End If
 
@@ -46,14 +46,14 @@ Partial Public Class Addin
                 End If
             End If
 
-            ' With this off, every check is skipped and s is left as passed in.
+            ' With this off, every check is skipped and cancel is left as passed in.
             If mailRules.MailRulesCheck = False Then
                 Return
             End If
 
             ' Kept so the separate password mail can be sent from the same account as the
             ' original.
-            _currentAccount = CType(CallByName(o, StringLookup.GetString(4802), CallType.Get), OL.Account)
+            _currentAccount = CType(CallByName(item, StringLookup.GetString(4802), CallType.Get), OL.Account)
 
             Dim workFolder = Path.Combine(DataFolder, StringLookup.GetString(1358))
             Dim tempFolder = Path.Combine(DataFolder, StringLookup.GetString(4838))
@@ -83,7 +83,7 @@ Partial Public Class Addin
             'メールリストの取得
             Dim emails = New HashSet(Of String)
             Dim totalNum As Integer, outerNum As Integer, innerNum As Integer, hasEmptyAddress As Boolean
-            CollectRecipients(CType(CallByName(o, StringLookup.GetString(5042), CallType.Get), OL.Recipients), dtMail, totalNum, outerNum, innerNum, emails, hasEmptyAddress)
+            CollectRecipients(CType(CallByName(item, StringLookup.GetString(5042), CallType.Get), OL.Recipients), dtMail, totalNum, outerNum, innerNum, emails, hasEmptyAddress)
 
             Dim mixMailSending As Boolean
             Dim innerSending As Boolean
@@ -135,7 +135,7 @@ Partial Public Class Addin
             dtError.Columns.Add(StringLookup.GetString(5066))
 
             ' If this property returns Nothing, ToString raises and the outer handler takes over.
-            Dim outputBody As String = CallByName(o, StringLookup.GetString(5084), CallType.Get).ToString
+            Dim outputBody As String = CallByName(item, StringLookup.GetString(5084), CallType.Get).ToString
 
             Dim attachmentTargetSize As Double = 0
             Dim replaceList = New List(Of KeywordReplace)
@@ -143,24 +143,24 @@ Partial Public Class Addin
             Dim replaceStr As String = StringLookup.GetString(5160)
 
             If (mailRules.AttachmentCheck) Then
-                For attachmentIndex As Integer = 1 To CInt(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
-                    attachmentTargetSize += CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, attachmentIndex), StringLookup.GetString(5268), CallType.Get)
+                For attachmentIndex As Integer = 1 To CInt(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
+                    attachmentTargetSize += CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, attachmentIndex), StringLookup.GetString(5268), CallType.Get)
                 Next
                 ' Attachment keywords are only examined when there are no attachments or their
                 ' sizes sum to 0. The body is searched before the subject, and only the first
                 ' matching keyword is reported.
-                If (CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) = 0 Or attachmentTargetSize = 0) Then
+                If (CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) = 0 Or attachmentTargetSize = 0) Then
                     For Each checkKeyword As String In mailRules.AttachmentKeywords
                         If outputBody.Contains(checkKeyword) Then
-                            If (CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
+                            If (CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5286), checkKeyword))
                             Else
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5356), checkKeyword))
                             End If
                             replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
                             Exit For
-                        ElseIf (CallByName(o, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
-                            If (CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
+                        ElseIf (CallByName(item, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
+                            If (CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5286), checkKeyword))
                             Else
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5478), checkKeyword))
@@ -176,17 +176,17 @@ Partial Public Class Addin
             If (mailRules.NeedPassword) Then
                 ' Outlook collections are 1-based, hence the loop from 1 to the count. Only
                 ' attachments with a size above 0 are saved and tested.
-                For checkedAttachmentIndex As Integer = 1 To CInt(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
-                    Dim isTarget As Boolean = CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 AndAlso
-                        CallByName(CallByName(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get), StringLookup.GetString(2712), CallType.Get), StringLookup.GetString(5606), CallType.Get, StringLookup.GetString(5626))
+                For checkedAttachmentIndex As Integer = 1 To CInt(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
+                    Dim isTarget As Boolean = CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 AndAlso
+                        CallByName(CallByName(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get), StringLookup.GetString(2712), CallType.Get), StringLookup.GetString(5606), CallType.Get, StringLookup.GetString(5626))
                     If isTarget Then
                         Dim tempFileName As String = String.Format(StringLookup.GetString(5638), Date.Now.ToString(StringLookup.GetString(5718)))
                         tempFileName = Path.Combine(Path.Combine(DataFolder, StringLookup.GetString(5760)), tempFileName)
 
-                        CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5772), CallType.Method, tempFileName)
+                        CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5772), CallType.Method, tempFileName)
 
                         If Not IsEncryptedZip(tempFileName) Then
-                            dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5796), CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)))
+                            dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5796), CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)))
                         End If
 
                         ' A failed delete is ignored so a locked temp file does not stop the
@@ -204,7 +204,7 @@ Partial Public Class Addin
                 ' Only runs when the attachment sizes sum above 0, and reports at most one
                 ' keyword.
                 For Each checkKeyword As String In mailRules.PasswordKeywords
-                    If outputBody.Contains(checkKeyword) OrElse (CallByName(o, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
+                    If outputBody.Contains(checkKeyword) OrElse (CallByName(item, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
                         dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(5862), checkKeyword))
                         replaceList.Add(New KeywordReplace(checkKeyword, String.Format(replaceStr, checkKeyword)))
                         Exit For
@@ -286,7 +286,7 @@ Partial Public Class Addin
                 ' A keyword found in the first 200 body characters is reported only when
                 ' mixMailSending is True. A match without it does not stop the loop.
                 For Each checkKeyword As String In mailRules.SecretKeywords
-                    If (recipientsBody.IndexOf(checkKeyword, 0, StringComparison.CurrentCultureIgnoreCase) >= 0 Or CallByName(CallByName(o, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(6052), CallType.Get, checkKeyword, 0, StringComparison.CurrentCultureIgnoreCase) >= 0) Then
+                    If (recipientsBody.IndexOf(checkKeyword, 0, StringComparison.CurrentCultureIgnoreCase) >= 0 Or CallByName(CallByName(item, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(6052), CallType.Get, checkKeyword, 0, StringComparison.CurrentCultureIgnoreCase) >= 0) Then
                         If (mixMailSending) Then
                             If (attachmentTargetSize = 0) Then
                                 dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(6070), checkKeyword))
@@ -433,20 +433,20 @@ Partial Public Class Addin
             Dim necessaryAttachmentExist As Boolean
             If (mailRules.NeedZip) Then
 
-                For checkedAttachmentIndex As Integer = 1 To CInt(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
+                For checkedAttachmentIndex As Integer = 1 To CInt(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
                     ' Non-archives that are not excluded mark necessaryAttachmentExist, which
                     ' later shows the compression controls and the empty-zip-name prompt. Archives
                     ' that are not zip get a 7394 finding each.
-                    If CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 Then
-                        If IsArchive(CStr(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get))) = False Then
-                            If IsExcluded(CStr(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)), mailRules.ExcludeExts) = False Then
-                                If CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 Then
-                                    dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7298), CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)))
+                    If CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 Then
+                        If IsArchive(CStr(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get))) = False Then
+                            If IsExcluded(CStr(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)), mailRules.ExcludeExts) = False Then
+                                If CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5268), CallType.Get) > 0 Then
+                                    dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7298), CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get)))
                                     necessaryAttachmentExist = True
                                 End If
                             End If
                         Else
-                            If IsZip(CStr(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get))) = False Then
+                            If IsZip(CStr(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, checkedAttachmentIndex), StringLookup.GetString(5586), CallType.Get))) = False Then
                                 dtError.Rows.Add(StringLookup.GetString(5856), StringLookup.GetString(7394))
                             End If
                         End If
@@ -461,7 +461,7 @@ Partial Public Class Addin
                 ' must be doubled or String.Format throws.
                 For Each customizeRule As Keyword In mailRules.CustomizeKeywords
                     'キーワードが題名又は本文にあればエラーにする
-                    If (CallByName(o, StringLookup.GetString(5460), CallType.Get).ToString.Contains(customizeRule.Word) OrElse (outputBody.Contains(customizeRule.Word))) Then
+                    If (CallByName(item, StringLookup.GetString(5460), CallType.Get).ToString.Contains(customizeRule.Word) OrElse (outputBody.Contains(customizeRule.Word))) Then
                         replaceList.Add(New KeywordReplace(customizeRule.Word, String.Format(replaceStr, customizeRule.Word)))
                         dtError.Rows.Add(StringLookup.GetString(5280), String.Format(customizeRule.Message, customizeRule.Word))
                     End If
@@ -478,10 +478,10 @@ Partial Public Class Addin
             End If
 
             '題名が空かどうか
-            If (CallByName(CallByName(o, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(7522), CallType.Get) = 0) Then
-                dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7538), CallByName(o, StringLookup.GetString(5460), CallType.Get)))
-            ElseIf CallByName(CallByName(o, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(7522), CallType.Get) < 3 Then
-                dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7568), CallByName(o, StringLookup.GetString(5460), CallType.Get)))
+            If (CallByName(CallByName(item, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(7522), CallType.Get) = 0) Then
+                dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7538), CallByName(item, StringLookup.GetString(5460), CallType.Get)))
+            ElseIf CallByName(CallByName(item, StringLookup.GetString(5460), CallType.Get), StringLookup.GetString(7522), CallType.Get) < 3 Then
+                dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7568), CallByName(item, StringLookup.GetString(5460), CallType.Get)))
             End If
 
             If (mailRules.OuterTitlesCheck Or mailRules.InnerTitlesCheck) Then
@@ -505,7 +505,7 @@ Partial Public Class Addin
                         replaceList.Add(New KeywordReplace(result.Value, String.Format(replaceStr, result.Value)))
                     End If
                 End If
-                result = pattern.Match(CStr(CallByName(o, StringLookup.GetString(5460), CallType.Get)))
+                result = pattern.Match(CStr(CallByName(item, StringLookup.GetString(5460), CallType.Get)))
                 If result.Success Then
                     If Validator.ValidateMyNumber(result.Value.Replace(StringLookup.GetString(7876), "").Replace(StringLookup.GetString(7882), "")) Then
                         dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7944), result.Value))
@@ -585,7 +585,7 @@ Partial Public Class Addin
 
             ' The compression and password-mail controls are hidden unless attachments exist,
             ' their sizes sum above 0 and one of them needs compressing.
-            If (CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) = 0 Or (attachmentTargetSize = 0) Or Not necessaryAttachmentExist) Then
+            If (CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) = 0 Or (attachmentTargetSize = 0) Or Not necessaryAttachmentExist) Then
                 frmResult.LabelCompress.Visible = False
                 frmResult.TextBoxZipFileName.Visible = False
                 frmResult.TextBoxPassword.Visible = False
@@ -599,7 +599,7 @@ Partial Public Class Addin
             End If
 
             frmResult.Password = mailRules.DefaultPassword
-            frmResult._item = o
+            frmResult._item = item
             If (innerSending) Then
                 frmResult.NumericUpDownDeferredDeliveryTime.Value = mailRules.DeferredDeliveryTimeOuter
             Else
@@ -608,19 +608,19 @@ Partial Public Class Addin
             ' The password mail created below is given the 8648 entry, so when that mail later
             ' passes through this check it gets DeferredDeliveryTimePassword instead of the inner
             ' or outer delay.
-            If (CallByName(CallByName(o, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And CallByName(CallByName(o, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(8648)) IsNot Nothing) Then
+            If (CallByName(CallByName(item, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And CallByName(CallByName(item, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(8648)) IsNot Nothing) Then
                 frmResult.NumericUpDownDeferredDeliveryTime.Value = mailRules.DeferredDeliveryTimePassword
             End If
 
             ' Outlook uses this far-future value to mean no deferred delivery, so any other value
             ' means a delivery time is already set.
-            If CallByName(o, StringLookup.GetString(8736), CallType.Get) IsNot Nothing AndAlso CallByName(o, StringLookup.GetString(8736), CallType.Get) <> #1/1/4501# Then
+            If CallByName(item, StringLookup.GetString(8736), CallType.Get) IsNot Nothing AndAlso CallByName(item, StringLookup.GetString(8736), CallType.Get) <> #1/1/4501# Then
                 dtError.Rows.Add(StringLookup.GetString(8052), StringLookup.GetString(8780))
             End If
 
             ' Zero counts are shown as empty text rather than 0.
             frmResult.Text = String.Format(StringLookup.GetString(8912), IIf(totalNum = 0, "", totalNum), IIf(outerNum = 0, "", outerNum), IIf(innerNum = 0, "", innerNum))
-            frmResult.subject = CallByName(o, StringLookup.GetString(5460), CallType.Get).ToString
+            frmResult.subject = CallByName(item, StringLookup.GetString(5460), CallType.Get).ToString
             frmResult.outputBody = outputBody
             frmResult.replaceList = replaceList
             Dim dlgResult As DialogResult = frmResult.ShowDialog()
@@ -630,25 +630,25 @@ Partial Public Class Addin
                 ' Recomputed from the item's attachments as they are after the dialog closes.
                 attachmentTargetSize = 0
                 Dim maxSize As Double = 0
-                For i As Integer = 1 To CInt(CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
-                    attachmentTargetSize += CallByName(CallByName(o, StringLookup.GetString(5228), CallType.Get, i), StringLookup.GetString(5268), CallType.Get)
+                For i As Integer = 1 To CInt(CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get))
+                    attachmentTargetSize += CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get, i), StringLookup.GetString(5268), CallType.Get)
                 Next
                 Double.TryParse(mailRules.MaxAttachmentSize, maxSize)
                 ' The setting is in megabytes and is multiplied out to compare with the summed
                 ' sizes. Example: 10 gives 10 * 1024 * 1024 = 10485760. A setting that is 0 or not
                 ' numeric disables the limit. The prompt appears only when both earlier conditions
-                ' hold, and answering No sets s and returns.
+                ' hold, and answering No sets cancel and returns.
                 If maxSize > 0 _
                     And attachmentTargetSize > maxSize * 1024 * 1024 _
                     AndAlso MessageBox.Show(String.Format(StringLookup.GetString(8988), mailRules.MaxAttachmentSize.ToString()), StringLookup.GetString(9064), MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then
-                    s = True
+                    cancel = True
                     Return
                 End If
                 If necessaryAttachmentExist _
                     And innerSending _
                     And frmResult.TextBoxZipFileName.Text = "" _
                     AndAlso MessageBox.Show(String.Format(StringLookup.GetString(9078), mailRules.MaxAttachmentSize.ToString()), StringLookup.GetString(9064), MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.No Then
-                    s = True
+                    cancel = True
                     Return
                 End If
 
@@ -670,7 +670,7 @@ Partial Public Class Addin
                         newItem = folders.Add(OLE.OlItemType.olMailItem)
 
                         ' Each copied recipient keeps the type read from the original.
-                        For Each recipient As Object In CallByName(o, StringLookup.GetString(5042), CallType.Get)
+                        For Each recipient As Object In CallByName(item, StringLookup.GetString(5042), CallType.Get)
                             newItem.Recipients.Add(CStr(CallByName(recipient, StringLookup.GetString(9142), CallType.Get))).Type = CInt(CallByName(recipient, StringLookup.GetString(3986), CallType.Get))
                         Next
 
@@ -681,7 +681,7 @@ Partial Public Class Addin
                         newItem.UserProperties.Add(StringLookup.GetString(8648), OLE.OlUserPropertyType.olText, StringLookup.GetString(8046))
                         newItem.BodyFormat = OLE.OlBodyFormat.olFormatPlain
                         newItem.Recipients.ResolveAll()
-                        newItem.Subject = StringLookup.GetString(9180) & ReplaceTokens(CStr(CallByName(o, StringLookup.GetString(5460), CallType.Get)), allAddress)
+                        newItem.Subject = StringLookup.GetString(9180) & ReplaceTokens(CStr(CallByName(item, StringLookup.GetString(5460), CallType.Get)), allAddress)
                         newItem.Body = ReplaceTokens(mailRules.PasswordMailBody, allAddress)
 
                         Threading.Thread.Sleep(100)
@@ -695,7 +695,7 @@ Partial Public Class Addin
                         passwordMailItem.Display(False)
                         _isSettingsLoaded = False
 
-                        ' An exception in this block is only shown; s is not changed, so the
+                        ' An exception in this block is only shown; cancel is not changed, so the
                         ' original mail still goes out.
                         passwordMailItem.SendUsingAccount = _currentAccount
 
@@ -733,19 +733,19 @@ Partial Public Class Addin
                 WriteRegistryValue(StringLookup.GetString(8602), IIf(frmResult.CheckBoxCreatePasswordEmail.Checked, StringLookup.GetString(8046), StringLookup.GetString(8642)))
                 ' The delay is applied only when no delivery time is set yet, so a time the user
                 ' chose is not overwritten.
-                If (CallByName(o, StringLookup.GetString(8736), CallType.Get) = #1/1/4501#) Then
+                If (CallByName(item, StringLookup.GetString(8736), CallType.Get) = #1/1/4501#) Then
                     Dim intDelayDeliverTime As Double = 0
                     Double.TryParse(frmResult.NumericUpDownDeferredDeliveryTime.Value, intDelayDeliverTime)
                     ' The value is in minutes, and anything below 1 means no delay. Example: 5
                     ' sets delivery to now plus 5 minutes.
                     If (intDelayDeliverTime >= 1) Then
-                        CallByName(o, StringLookup.GetString(8736), CallType.Let, Date.Now.AddMinutes(intDelayDeliverTime))
+                        CallByName(item, StringLookup.GetString(8736), CallType.Let, Date.Now.AddMinutes(intDelayDeliverTime))
                     End If
                 End If
 
             ElseIf dlgResult = DialogResult.Yes Then
                 frmResult.Close()
-                Dim frm As New DialogSplitMail(CType(o, OL.MailItem))
+                Dim frm As New DialogSplitMail(CType(item, OL.MailItem))
 
                 Dim dv As DataView = New DataView(dtMail)
                 ' The distinct copy leaves out 3986 and 4860, so recipients that differ only in
@@ -775,16 +775,16 @@ Partial Public Class Addin
                 If frm IsNot Nothing Then
                     frm.Dispose()
                 End If
-                ' s is set on this path whatever the split dialog returns, so this handler never
+                ' cancel is set on this path whatever the split dialog returns, so this handler never
                 ' releases the original item.
-                s = True
+                cancel = True
             Else
                 ' Dialog閉じる
-                s = True
+                cancel = True
             End If
 
             ' Removes the entry that makes the next pass skip the check.
-            Dim toUserProperty As OL.UserProperty = CType(CallByName(CallByName(o, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)), OL.UserProperty)
+            Dim toUserProperty As OL.UserProperty = CType(CallByName(CallByName(item, StringLookup.GetString(4692), CallType.Get), StringLookup.GetString(4724), CallType.Get, StringLookup.GetString(4736)), OL.UserProperty)
             If toUserProperty IsNot Nothing Then
                 toUserProperty.Delete()
             End If
@@ -805,12 +805,12 @@ Partial Public Class Addin
         Catch ex As Exception
             ShowMessage(ex.Message, ex, True)
 
-            ' On any error the user decides: Yes sets s to False, No sets it to True.
+            ' On any error the user decides: Yes sets cancel to False, No sets it to True.
             If MessageBox.Show((StringLookup.GetString(9320) & ex.Message & StringLookup.GetString(3928) & ex.StackTrace), FriendlyName, MessageBoxButtons.YesNo,
                 MessageBoxIcon.Error) = DialogResult.Yes Then
-                s = False
+                cancel = False
             Else
-                s = True
+                cancel = True
             End If
 
         End Try

@@ -13,24 +13,24 @@ Imports CNo_Miss.Util
 Imports OutlookNoMissAddin.Helper
 Partial Public Class Addin
 
-    Private Sub GetCompanyname(o As Recipient, ByRef toName As String, ByRef toType As String, ByRef ccName As String, ByRef ccType As String, ByRef toCompany As String, ByRef toDepartment As String, ByRef toJobTitle As String, ByRef ccCompany As String, ByRef ccDepartment As String, ByRef ccJobTitle As String)
+    Private Sub GetCompanyname(recipient As Recipient, ByRef toName As String, ByRef toType As String, ByRef ccName As String, ByRef ccType As String, ByRef toCompany As String, ByRef toDepartment As String, ByRef toJobTitle As String, ByRef ccCompany As String, ByRef ccDepartment As String, ByRef ccJobTitle As String)
 
         ' Type 1 is an Outlook To recipient and 2 is a CC. Other types, such as BCC, change
         ' nothing.
-        If o.Type = 1 Then
+        If recipient.Type = OlMailRecipientType.olTo Then
 
             ' A name the caller already passed in is kept, unless a non-empty last name replaces
             ' it below.
             If toName = "" Then
-                toName = CStr(ExtractGivenName(o.Name))
+                toName = CStr(ExtractGivenName(recipient.Name))
             End If
             ' Any failure while resolving or looking up is swallowed. The name from the display
             ' name then stays, and company, title and department keep their values from entry.
             Try
-                If o.Resolve() Then
-                    If o.AddressEntry.Type = strExchangeUser Then
+                If recipient.Resolve() Then
+                    If recipient.AddressEntry.Type = strExchangeUser Then
                         Dim cuser As NetOffice.OutlookApi.ExchangeUser
-                        cuser = o.AddressEntry.GetExchangeUser
+                        cuser = recipient.AddressEntry.GetExchangeUser
 
                         If cuser IsNot Nothing Then
                             toCompany = cuser.CompanyName
@@ -44,7 +44,7 @@ Partial Public Class Addin
 
                         End If
                     Else
-                        Dim objContact As Object = o.AddressEntry.GetContact
+                        Dim objContact As Object = recipient.AddressEntry.GetContact
                         If TypeOf objContact Is NetOffice.OutlookApi.ContactItem Then
                             toCompany = CStr(objContact.CompanyName)
 
@@ -71,7 +71,7 @@ Partial Public Class Addin
                 ' address is lowercased, so configured domains must be lowercase. "*@domain" needs
                 ' the address to end in "@domain", so a subdomain such as "@mail.domain" does not
                 ' match.
-                If o.Address.ToLower Like (String.Format("*@{0}", domain)) Then
+                If recipient.Address.ToLower Like (String.Format("*@{0}", domain)) Then
 
                     Fellow = True
                     Exit For
@@ -80,7 +80,7 @@ Partial Public Class Addin
             For Each email1 As String In Globle.mailRules.Emails
                 ' Equals is case-sensitive, so configured addresses must be lowercase to match the
                 ' lowercased address.
-                If o.Address.ToLower().Equals(email1) Then
+                If recipient.Address.ToLower().Equals(email1) Then
                     Fellow = True
                     Exit For
                 End If
@@ -97,16 +97,16 @@ Partial Public Class Addin
 
         End If
         ' This mirrors the To branch, so a change to the rules must be made in both.
-        If o.Type = 2 Then
+        If recipient.Type = OlMailRecipientType.olCC Then
             If ccName = "" Then
-                ccName = CStr(ExtractGivenName(o.Name))
+                ccName = CStr(ExtractGivenName(recipient.Name))
             End If
 
             Try
-                If o.Resolve() Then
-                    If o.AddressEntry.Type = strExchangeUser Then
+                If recipient.Resolve() Then
+                    If recipient.AddressEntry.Type = strExchangeUser Then
                         Dim cuser As NetOffice.OutlookApi.ExchangeUser
-                        cuser = o.AddressEntry.GetExchangeUser
+                        cuser = recipient.AddressEntry.GetExchangeUser
 
                         If cuser IsNot Nothing Then
                             ccCompany = cuser.CompanyName
@@ -121,7 +121,7 @@ Partial Public Class Addin
 
                         End If
                     Else
-                        Dim objContact As Object = o.AddressEntry.GetContact
+                        Dim objContact As Object = recipient.AddressEntry.GetContact
                         If TypeOf objContact Is NetOffice.OutlookApi.ContactItem Then
                             ccCompany = CStr(objContact.CompanyName)
 
@@ -143,13 +143,13 @@ Partial Public Class Addin
             Dim Fellow = False
 
             For Each domain As String In Globle.mailRules.Domains
-                If (o.Address.ToLower) Like (String.Format("*@{0}", domain)) Then
+                If (recipient.Address.ToLower) Like (String.Format("*@{0}", domain)) Then
                     Fellow = True
                     Exit For
                 End If
             Next
             For Each email1 As String In Globle.mailRules.Emails
-                If o.Address.ToLower().Equals(email1) Then
+                If recipient.Address.ToLower().Equals(email1) Then
                     Fellow = True
                     Exit For
                 End If

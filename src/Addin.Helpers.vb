@@ -219,12 +219,12 @@ Partial Public Class Addin
         End If
     End Sub
 
-    Private Sub ReleaseComObject(ByRef o As [Object])
+    Private Sub ReleaseComObject(ByRef comObject As Object)
         Try
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(o)
-            o = Nothing
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(comObject)
+            comObject = Nothing
         Catch
-            o = Nothing
+            comObject = Nothing
         Finally
             System.GC.Collect()
         End Try
@@ -233,13 +233,13 @@ Partial Public Class Addin
     ''' <summary>
     ''' 替换文本中的{}
     ''' </summary>
-    Private Function ReplaceTokens(ByVal s As String, ByVal ht As Hashtable)
+    Private Function ReplaceTokens(ByVal text As String, ByVal tokens As Hashtable)
 
-        Dim res As String = s
+        Dim res As String = text
 
-        For Each key As String In ht.Keys
+        For Each key As String In tokens.Keys
 
-            res = res.Replace(String.Format("{{{0}}}", key), ht(key))
+            res = res.Replace(String.Format("{{{0}}}", key), tokens(key))
 
         Next
 
@@ -248,13 +248,13 @@ Partial Public Class Addin
     End Function
 
     ''取得姓
-    Private Function ExtractFamilyName(s As String)
+    Private Function ExtractFamilyName(fullName As String)
 
         Try
-            If Not s Is Nothing AndAlso Not s = "" Then
-                Dim list As String() = s.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" ", "　", ".", ",")
+            If Not fullName Is Nothing AndAlso Not fullName = "" Then
+                Dim list As String() = fullName.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" ", "　", ".", ",")
                 If list.Length > 0 Then
-                    If Globle.isHankaku(s) = True Then
+                    If Globle.isHankaku(fullName) = True Then
                         Return list(0)
                     Else
                         Return list(list.Length - 1)
@@ -268,14 +268,14 @@ Partial Public Class Addin
 
     End Function
 
-    Private Function ExtractGivenName(s As String)
+    Private Function ExtractGivenName(fullName As String)
 
         Try
 
-            If Not s Is Nothing AndAlso Not s = "" Then
-                Dim list As String() = s.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" "c, "　"c, ","c)
+            If Not fullName Is Nothing AndAlso Not fullName = "" Then
+                Dim list As String() = fullName.Trim.Replace("　", " ").Replace(".", "").Replace(",", "").Replace("(", "").Replace(")", "").Replace("（", "").Replace("）", "").Split(" "c, "　"c, ","c)
                 If list.Length > 0 Then
-                    If Globle.isHankaku(s) = True Then
+                    If Globle.isHankaku(fullName) = True Then
                         Return list(list.Length - 1)
                     Else
                         Return list(0)

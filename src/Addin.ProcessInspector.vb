@@ -14,10 +14,10 @@ Partial Public Class Addin
 
 #Region "安全性检查"
 
-    Private Sub ProcessInspector(ByVal o As Inspector)
+    Private Sub ProcessInspector(ByVal inspector As Inspector)
         ' The whole check runs only for mail items; any other item type in the inspector gives
         ' Nothing here and nothing below runs.
-        Dim mailItem = TryCast(o.CurrentItem, MailItem)
+        Dim mailItem = TryCast(inspector.CurrentItem, MailItem)
 
         ''https://msdn.microsoft.com/en-us/library/office/ff861581(v=office.15).aspx
         ' Only the first call sets the baseline; later ones compare against the write time the
@@ -78,9 +78,9 @@ Partial Public Class Addin
                         End Try
 
                         If accounts IsNot Nothing Then
-                            Using emunt = accounts.GetEnumerator
-                                While emunt.MoveNext
-                                    Dim account = emunt.Current
+                            Using accountEnumerator = accounts.GetEnumerator
+                                While accountEnumerator.MoveNext
+                                    Dim account = accountEnumerator.Current
                                     If account.SmtpAddress.Contains("@") Then
                                         Dim domain = account.SmtpAddress.Split("@"c)(1).ToLower()
 

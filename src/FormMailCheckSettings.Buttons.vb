@@ -5,7 +5,7 @@ Partial Public Class FormMailCheckSettings
        Inherits System.Windows.Forms.Form
 
 
-       Private Sub SaveClicked(ByVal o As System.Object, ByVal s As System.EventArgs) Handles ButtonOK.Click
+       Private Sub SaveClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
            ' The millisecond timestamp keeps each backup name distinct, since File.Copy without
            ' overwrite throws if the name already exists.
            ' Backups go into DataFolder\Backup, the folder Clear backup folder empties.
@@ -40,7 +40,7 @@ Partial Public Class FormMailCheckSettings
 
        End Sub
 
-       Private Sub ClearDataFolder(ByVal o As System.Object, ByVal s As System.EventArgs) Handles ButtonClearFolder.Click
+       Private Sub ClearDataFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClearFolder.Click
            ' Any error stops deleting and is shown; files already deleted stay deleted.
            Try
                If MessageBox.Show(String.Format("All the files in folder {0} will be deleted along with the Subfolders. Are you sure, you want to empty the folder?", Path.Combine(Globle.DataFolder, "Backup")), "Clear Backup folder", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
@@ -60,7 +60,7 @@ Partial Public Class FormMailCheckSettings
            End Try
        End Sub
 
-       Private Sub OnLinkClicked(ByVal o As Object, ByVal s As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
+       Private Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
            Try
 			Using PrC As New System.Diagnostics.Process()
                    Process.Start("https://help.example/mail-check-settings")
@@ -71,14 +71,14 @@ Partial Public Class FormMailCheckSettings
 		End Try
 	End Sub
 
-       Private Function ToStringOrEmpty(ByVal o As Object) As String
-           Dim s As String
-           If o Is Nothing Then
-               s = ""
+       Private Function ToStringOrEmpty(ByVal value As Object) As String
+           Dim text As String
+           If value Is Nothing Then
+               text = ""
            Else
-               s = o.ToString()
+               text = value.ToString()
            End If
-           Return s
+           Return text
        End Function
 
 

@@ -9,7 +9,7 @@ Partial Public Class FormMailCheckSettings
     ''' <summary>
     ''' On load, focus goes to OK rather than the first control in tab order.
     ''' </summary>
-    Private Sub SelectOkButton(ByVal o As Object, ByVal s As EventArgs) Handles MyBase.Load
+    Private Sub SelectOkButton(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ButtonOK.Select()
     End Sub
 
@@ -194,7 +194,7 @@ Partial Public Class FormMailCheckSettings
     ''' <summary>
     ''' Cancel only closes the form. The constructor has already replaced Globle.mailRules.
     ''' </summary>
-    Private Sub CloseForm(ByVal o As Object, ByVal s As EventArgs) Handles ButtonCancel.Click
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonCancel.Click
         Close()
     End Sub
 End Class
