@@ -652,9 +652,9 @@ Partial Public Class Addin
                     Return
                 End If
 
-                ' _isSettingsLoaded is True only while Display runs below and False otherwise from
+                ' _isShowingPasswordMail is True only while Display runs below and False otherwise from
                 ' here on.
-                _isSettingsLoaded = False
+                _isShowingPasswordMail = False
 
                 If frmResult.CreatePasswordEmail And (frmResult.TextBoxPassword.Text <> "") Then
                     Dim objNS As OL.NameSpace = Nothing
@@ -690,10 +690,10 @@ Partial Public Class Addin
                         Threading.Thread.Sleep(200)
                         passwordMailItem.Save()
                         Threading.Thread.Sleep(100)
-                        _isSettingsLoaded = True
+                        _isShowingPasswordMail = True
 
                         passwordMailItem.Display(False)
-                        _isSettingsLoaded = False
+                        _isShowingPasswordMail = False
 
                         ' An exception in this block is only shown; cancel is not changed, so the
                         ' original mail still goes out.

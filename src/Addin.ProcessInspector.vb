@@ -221,7 +221,7 @@ Partial Public Class Addin
                     ' And binds tighter than Or here, so ReplyMessageTemplateCheck alone satisfies
                     ' the middle group. And/Or do not short-circuit, so Subject is read even when
                     ' the earlier parts are already False.
-                    If Not _isSettingsLoaded And
+                    If Not _isShowingPasswordMail And
                         (innerCount = 0 And mailRules.NewMessageTemplateCheck And
                                                 String.IsNullOrEmpty(mailItem.EntryID) Or
                                             mailRules.ReplyMessageTemplateCheck) And
@@ -447,7 +447,7 @@ Partial Public Class Addin
                         End If
 
                         ' This path always returns, whether the dialog was confirmed or not. The
-                        ' enforcement and reply text below are skipped, and _isSettingsLoaded is
+                        ' enforcement and reply text below are skipped, and _isShowingPasswordMail is
                         ' not reset.
                         Return
                     End If
@@ -492,7 +492,7 @@ Partial Public Class Addin
                     End If
 
                     '预览窗口的reply处理
-                    If Not _isSettingsLoaded And
+                    If Not _isShowingPasswordMail And
                         String.IsNullOrEmpty(mailItem.EntryID) And
                             innerCount <> 0 Then
 
@@ -558,7 +558,7 @@ Partial Public Class Addin
 
                     ' The flag is cleared only on this path. Every early Return leaves it as it
                     ' was.
-                    _isSettingsLoaded = False
+                    _isShowingPasswordMail = False
 
                 Catch exx As Exception
                     ' Every failure in this block is reported as a configuration format error,

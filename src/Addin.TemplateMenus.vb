@@ -274,10 +274,10 @@ Partial Public Class Addin
         Dim dirs As String() = IO.Directory.GetDirectories(folder)
         For Each d In dirs
             Dim subDir As New IO.DirectoryInfo(d)
-            _checkCount += 1
-            ' The counter is incremented before use, so folder ids start at "_folder1" while file
-            ' ids start at "_file0".
-            xml.Append("<menu id=""" & prefixControlId & "_folder" & CStr(_checkCount) & """ label=""" & SpecialCharacterReplacer.replaceXmlNonPermit(subDir.Name) & """ >")
+            _folderIndex += 1
+            ' The counter starts at 1 and is incremented before use, so folder ids start at
+            ' "_folder2" while file ids start at "_file0".
+            xml.Append("<menu id=""" & prefixControlId & "_folder" & CStr(_folderIndex) & """ label=""" & SpecialCharacterReplacer.replaceXmlNonPermit(subDir.Name) & """ >")
             xml.Append(BuildTemplateXml(d, prefixControlId))
             xml.Append("</menu>")
         Next

@@ -40,13 +40,13 @@ Partial Public Class Addin
 
     Private _lastCheckTime As Date
 
-    Private _isSettingsLoaded As Boolean
+    Private _isShowingPasswordMail As Boolean
 
     Private _currentAccount As NetOffice.OutlookApi.Account
     Private _currentItem As Object = 0
 
     Private _valueMailFrom As Integer = 1
-    Private _checkCount As Integer = 1
+    Private _folderIndex As Integer = 1
 
 #End Region
 
