@@ -154,8 +154,8 @@ Partial Public Class Addin
         ' Any entry that is not a file is treated as a directory and copied recursively.
         For Each fileSystemInfo In info.GetFileSystemInfos()
             Dim destinationFileName As String = Path.Combine(destinationPath, fileSystemInfo.Name)
-            Dim dir = TryCast(fileSystemInfo, FileInfo)
-            If dir Is Nothing Then
+            Dim sourceFile = TryCast(fileSystemInfo, FileInfo)
+            If sourceFile Is Nothing Then
                 CopyDirectory(fileSystemInfo.FullName, destinationFileName)
             Else
                 ' Existing files at the destination are overwritten.

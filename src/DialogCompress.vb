@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Public Class DialogCompress
 
     Private Shared ReadOnly REG_STORE As String = "Software\OutlookNoMissAddin\"
-    Private Shared ReadOnly REG_VALUE_NAME As String = "CompressPassword"
+    Private Shared ReadOnly REG_SUBKEY_NAME As String = "CompressPassword"
     Public DefaultPassword As String
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -20,7 +20,7 @@ Public Class DialogCompress
             ' The key must already exist: OpenSubKey returns Nothing for a missing key, and
             ' SetValue below would then throw.
             Dim regKey As RegistryKey
-            regKey = Registry.CurrentUser.OpenSubKey(REG_STORE & REG_VALUE_NAME, True)
+            regKey = Registry.CurrentUser.OpenSubKey(REG_STORE & REG_SUBKEY_NAME, True)
             regKey.SetValue("CodePage", ComboBoxCodePage.SelectedValue)
             ' A generated date name is never saved, so the last typed name survives for later
             ' runs.
@@ -80,7 +80,7 @@ Public Class DialogCompress
 
     Private Sub DialogCompress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The key is created on the first run, so that OK finds it.
-        Dim regKey As RegistryKey = Registry.CurrentUser.CreateSubKey(REG_STORE & REG_VALUE_NAME)
+        Dim regKey As RegistryKey = Registry.CurrentUser.CreateSubKey(REG_STORE & REG_SUBKEY_NAME)
         Dim codePage As String = regKey.GetValue("CodePage", 932)
         Dim zipFileName As String = regKey.GetValue("ZipFileName", "")
         ' The stored ZipPassword is not read back; the box starts from DefaultPassword, which the

@@ -4,8 +4,7 @@ Imports System.IO
 ''' Lets the user pick a template file and returns its full path in SelectedTemplatePath.
 ''' </summary>
 Public Class DialogNewMailItem
-    Private Shared ReadOnly FIXED_PATH_PAY_TO_HIDE As String = Globle.FIXED_PATH_PAY & PathAddin
-    Private Shared ReadOnly TemplatePathKeyPay As String = TemplatePathKeyName
+    Private Shared ReadOnly AddinKeyPath As String = Globle.SoftwareKeyPath & PathAddin
     Private TemplatePaths As List(Of String)
     Public SelectedTemplatePath As String
     Public TemplatePathKey As String
@@ -43,7 +42,7 @@ Public Class DialogNewMailItem
     Private Sub DialogNewMailItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' The key is created when absent and opened writable, so a default folder can be stored.
-            Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay)
+            Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(AddinKeyPath & TemplatePathKeyName)
             Dim PathTemplateValue As String = ""
 
             If PathKey IsNot Nothing Then
@@ -90,7 +89,7 @@ Public Class DialogNewMailItem
             FolderBrowserDialogTemplatePath.SelectedPath = LinkLabelTemplatePath.Text
             If FolderBrowserDialogTemplatePath.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
-                Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(FIXED_PATH_PAY_TO_HIDE & TemplatePathKeyPay)
+                Dim PathKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(AddinKeyPath & TemplatePathKeyName)
                 PathKey.SetValue(TemplatePathKey, FolderBrowserDialogTemplatePath.SelectedPath)
                 PathKey.Close()
                 LinkLabelTemplatePath.Text = FolderBrowserDialogTemplatePath.SelectedPath

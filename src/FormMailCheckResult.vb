@@ -306,7 +306,7 @@ Public Class FormMailCheckResult
                 outputBody = outputBody.Replace(key.Search, key.Replace)
             Next
 
-            Using sr As StreamWriter = New StreamWriter(Path.Combine(Globle.DataFolder, ReportTmpFolder), False, System.Text.Encoding.UTF8)
+            Using sr As StreamWriter = New StreamWriter(Path.Combine(Globle.DataFolder, ReportTmpFileName), False, System.Text.Encoding.UTF8)
                 If (useHtml) Then
                     sr.Write(String.Format(builder.ToString(), subject.ToString(), reportTitle, outputBody.Replace(vbCrLf, "<br/>").Replace(vbCr, "<br/>").Replace(vbLf, "<br/>").Replace("<br/>", "<br/>" & vbCrLf).Replace("#T1#", "<table").Replace("#T2#", "</table>").Replace("#T3#", "<br />").Replace("#T4#", "<modified></modified>").Replace("#T5#", "<mdf>").Replace("#T6#", "/mdf>")))
                 Else
@@ -321,7 +321,7 @@ Public Class FormMailCheckResult
             Thread.Sleep(100)
 
             Using myProcess As Process = New Diagnostics.Process()
-                Process.Start(Path.Combine(Globle.DataFolder, ReportTmpFolder))
+                Process.Start(Path.Combine(Globle.DataFolder, ReportTmpFileName))
             End Using
 
         Catch ex As Exception
@@ -329,7 +329,7 @@ Public Class FormMailCheckResult
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendSplit.Click
+    Private Sub ButtonSendSplit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendSplit.Click
         Me.DialogResult = Windows.Forms.DialogResult.Yes
     End Sub
 

@@ -16,12 +16,12 @@ Public Class Globle
 
     Public Shared ReadOnly SystemProductName As String = "OutlookNoMiss"
     ' Registry key of DialogNewMailItem's template folders: HKCU\Software\OutlookNoMissAddin\TemplatePath.
-    Public Shared ReadOnly FIXED_PATH_PAY As String = "Software\"
+    Public Shared ReadOnly SoftwareKeyPath As String = "Software\"
     Public Shared ReadOnly PathAddin As String = "OutlookNoMissAddin\"
     Public Shared ReadOnly TemplatePathKeyName As String = "TemplatePath"
     Public Shared ReadOnly OutlookTemplateFileExtension As String = ".xml"
     Public Shared ReadOnly HelpUrl As String = "https://help.example/templates"
-    Public Shared ReportTmpFile As String = Path.Combine(DataFolder, Helper.ReportTmpFolder)
+    Public Shared ReportTmpFile As String = Path.Combine(DataFolder, Helper.ReportTmpFileName)
 
 
     Public Shared Sub ShowMessage(message As String, Optional ex As Exception = Nothing, Optional needShowStack As Boolean = False)

@@ -55,7 +55,7 @@ Namespace Helper
 
         Public Const FolderDataName As String = "Data"
         Public Const FolderTempName As String = "Temp"
-        Public Const ReportTmpFolder As String = "report.html"
+        Public Const ReportTmpFileName As String = "report.html"
         Public Const HasAttachmentButNotInLine As String = "HasAttachmentButNotInLine"
         Public Const LinkFixAttachments As String = "https://help.example/fix-attachments?enterprise={0}&serial={1}&inline={2}&body={3}"
         Public Const LinkFixInline As String = "attachment-inline"
