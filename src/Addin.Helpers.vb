@@ -8,212 +8,212 @@ Partial Public Class Addin
 
 #Region "private method..."
 
-    Private Sub GetActionsData(ByRef Domains As DataTable, action As NetOffice.OutlookApi.AddressEntry, ByRef internalNumber As Integer, ByRef emailNumber As Integer,
-                               ByRef allNumber As Integer, lxr As String, ByRef domainslist As HashSet(Of String), ByRef IsDual As Boolean)
-        If Not action.Type.ToLower() = "smtp" Then
+    Private Sub AddAddressEntryRows(ByRef table As DataTable, entry As NetOffice.OutlookApi.AddressEntry, ByRef internalNumber As Integer, ByRef emailNumber As Integer,
+                               ByRef allNumber As Integer, recipientType As String, ByRef domains As HashSet(Of String), ByRef notExchangeServer As Boolean)
+        If Not entry.Type.ToLower() = "smtp" Then
 
-            If action.Members Is Nothing Then
-                Dim domain As DataRow = Domains.NewRow
-                If lxr = 1 Then
-                    domain.Item(0) = "内部投稿数"
-                    domain.Item(4) = "iColor"
+            If entry.Members Is Nothing Then
+                Dim row As DataRow = table.NewRow
+                If recipientType = 1 Then
+                    row.Item(0) = "内部投稿数"
+                    row.Item(4) = "iColor"
                     internalNumber += 1
-                ElseIf lxr = 2 Then
-                    domain.Item(0) = "Email投稿数"
-                    domain.Item(4) = "eColor"
+                ElseIf recipientType = 2 Then
+                    row.Item(0) = "Email投稿数"
+                    row.Item(4) = "eColor"
                     emailNumber += 1
-                ElseIf lxr = 3 Then
-                    domain.Item(0) = "全部投稿数"
-                    domain.Item(4) = "aColor"
+                ElseIf recipientType = 3 Then
+                    row.Item(0) = "全部投稿数"
+                    row.Item(4) = "aColor"
                     allNumber += 1
                 End If
 
-                domain.Item(3) = ""
+                row.Item(3) = ""
                 If (Globle.mailRules.DomainsCheck Or Globle.mailRules.EmailsCheck) Then
-                    domain.Item(3) = ConstHelper.isKey.No
+                    row.Item(3) = ConstHelper.isKey.No
                 End If
 
                 Try
-                    domain.Item(1) = action.Name
-                    domain.Item(2) = action.Address
+                    row.Item(1) = entry.Name
+                    row.Item(2) = entry.Address
                 Catch ex As Exception
 
                 End Try
 
                 If Globle.mailRules.DomainsCheck = True Then
-                    For Each doma As String In Globle.mailRules.Domains
-                        If domain.Item(2).ToString.ToLower Like String.Format("*@{0}", doma) Then
-                            domain.Item(3) = ConstHelper.isKey.yes
+                    For Each domain As String In Globle.mailRules.Domains
+                        If row.Item(2).ToString.ToLower Like String.Format("*@{0}", domain) Then
+                            row.Item(3) = ConstHelper.isKey.yes
                             Exit For
                         End If
                     Next
                 End If
 
                 If Globle.mailRules.EmailsCheck = True Then
-                    If domain.Item(3) <> ConstHelper.isKey.yes Then
-                        For Each ema As String In Globle.mailRules.Emails
-                            If (domain.Item(2).ToLower.Equals(ema)) Then
-                                domain.Item(3) = ConstHelper.isKey.yes
+                    If row.Item(3) <> ConstHelper.isKey.yes Then
+                        For Each email As String In Globle.mailRules.Emails
+                            If (row.Item(2).ToLower.Equals(email)) Then
+                                row.Item(3) = ConstHelper.isKey.yes
                             End If
                         Next
                     End If
                 End If
-                If domain.Item(3) = ConstHelper.isKey.No AndAlso action.Address <> "" Then
+                If row.Item(3) = ConstHelper.isKey.No AndAlso entry.Address <> "" Then
                     ' A directory address is not in mail form and has no host to add.
                     Try
-                        Dim ov As String = New System.Net.Mail.MailAddress(action.Address).Host
-                        If Not ov Is Nothing AndAlso Not domainslist.Contains(ov.ToLower()) Then
-                            domainslist.Add(ov.ToLower())
+                        Dim host As String = New System.Net.Mail.MailAddress(entry.Address).Host
+                        If Not host Is Nothing AndAlso Not domains.Contains(host.ToLower()) Then
+                            domains.Add(host.ToLower())
                         End If
                     Catch ex As Exception
 
                     End Try
                 End If
-                domain.Item(5) = False
+                row.Item(5) = False
                 Try
-                    Dim acm As NetOffice.OutlookApi.ContactItem = Nothing
+                    Dim contact As NetOffice.OutlookApi.ContactItem = Nothing
 
                     Try
-                        If Not action Is Nothing Then
-                            acm = action.GetContact()
+                        If Not entry Is Nothing Then
+                            contact = entry.GetContact()
                         End If
                     Catch ex As Exception
-                        domain.Item(2) = ""
+                        row.Item(2) = ""
                     End Try
 
-                    If Not acm Is Nothing Then
-                        domain.Item(8) = acm.CompanyName
-                        domain.Item(9) = acm.Department
-                        domain.Item(6) = acm.LastName
-                        domain.Item(7) = acm.FirstName
-                        domain.Item(5) = True
-                        domain.Item(10) = acm.Body
+                    If Not contact Is Nothing Then
+                        row.Item(8) = contact.CompanyName
+                        row.Item(9) = contact.Department
+                        row.Item(6) = contact.LastName
+                        row.Item(7) = contact.FirstName
+                        row.Item(5) = True
+                        row.Item(10) = contact.Body
                     Else
-                        IsDual = True
+                        notExchangeServer = True
                     End If
-                    If action.AddressEntryUserType = OlAddressEntryUserType.olLdapAddressEntry Then
-                        domain.Item(6) = "「オートコンプリート」"
+                    If entry.AddressEntryUserType = OlAddressEntryUserType.olLdapAddressEntry Then
+                        row.Item(6) = "「オートコンプリート」"
 
-                        If domain.Item(2) = "" Then
-                            domain.Item(3) = "連絡先が見つかりません"
+                        If row.Item(2) = "" Then
+                            row.Item(3) = "連絡先が見つかりません"
                         End If
                     End If
                 Catch ex As Exception
 
                 End Try
-                Domains.Rows.Add(domain)
+                table.Rows.Add(row)
 
             Else
-                For Each item As NetOffice.OutlookApi.AddressEntry In action.Members
-                    GetActionsData(Domains, item, internalNumber, emailNumber, allNumber, lxr, domainslist, IsDual)
+                For Each item As NetOffice.OutlookApi.AddressEntry In entry.Members
+                    AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, recipientType, domains, notExchangeServer)
                 Next
             End If
 
 
-        ElseIf action.Type.ToLower = "smtp" Then
-            Dim domain As DataRow = Domains.NewRow
-            If lxr = 1 Then
-                domain.Item(0) = "内部投稿数"
-                domain.Item(4) = "iColor"
+        ElseIf entry.Type.ToLower = "smtp" Then
+            Dim row As DataRow = table.NewRow
+            If recipientType = 1 Then
+                row.Item(0) = "内部投稿数"
+                row.Item(4) = "iColor"
                 internalNumber += 1
-            ElseIf lxr = 2 Then
-                domain.Item(0) = "Email投稿数"
-                domain.Item(4) = "eColor"
+            ElseIf recipientType = 2 Then
+                row.Item(0) = "Email投稿数"
+                row.Item(4) = "eColor"
                 emailNumber += 1
-            ElseIf lxr = 3 Then
-                domain.Item(0) = "全部投稿数"
-                domain.Item(4) = "aColor"
+            ElseIf recipientType = 3 Then
+                row.Item(0) = "全部投稿数"
+                row.Item(4) = "aColor"
                 allNumber += 1
             End If
-            domain.Item(3) = ""
+            row.Item(3) = ""
             If (Globle.mailRules.DomainsCheck Or Globle.mailRules.EmailsCheck) Then
-                domain.Item(3) = ConstHelper.isKey.No
+                row.Item(3) = ConstHelper.isKey.No
             End If
             If Globle.mailRules.CheckExchangeServerMailAddress Then
-                Dim acm As NetOffice.OutlookApi.ExchangeUser = Nothing
+                Dim exchangeUser As NetOffice.OutlookApi.ExchangeUser = Nothing
                 Try
-                    acm = action.GetExchangeUser()
-                    domain.Item(1) = acm.Name
-                    domain.Item(2) = acm.PrimarySmtpAddress
+                    exchangeUser = entry.GetExchangeUser()
+                    row.Item(1) = exchangeUser.Name
+                    row.Item(2) = exchangeUser.PrimarySmtpAddress
                 Catch ex As Exception
-                    domain.Item(2) = "削除済みのユーザー"
-                    domain.Item(3) = "連絡先が見つかりません"
-                    Domains.Rows.Add(domain)
+                    row.Item(2) = "削除済みのユーザー"
+                    row.Item(3) = "連絡先が見つかりません"
+                    table.Rows.Add(row)
                     Return
                 End Try
-                If Not acm Is Nothing Then
-                    If Not acm.AddressEntryUserType = OlAddressEntryUserType.olExchangeDistributionListAddressEntry Then
-                        domain.Item(1) = acm.Name
-                        domain.Item(2) = acm.PrimarySmtpAddress
+                If Not exchangeUser Is Nothing Then
+                    If Not exchangeUser.AddressEntryUserType = OlAddressEntryUserType.olExchangeDistributionListAddressEntry Then
+                        row.Item(1) = exchangeUser.Name
+                        row.Item(2) = exchangeUser.PrimarySmtpAddress
                         If Globle.mailRules.DomainsCheck = True Then
-                            For Each doma As String In Globle.mailRules.Domains
-                                If domain.Item(2).ToLower Like String.Format("*@{0}", doma) Then
-                                    domain.Item(3) = ConstHelper.isKey.yes
+                            For Each domain As String In Globle.mailRules.Domains
+                                If row.Item(2).ToLower Like String.Format("*@{0}", domain) Then
+                                    row.Item(3) = ConstHelper.isKey.yes
                                     Exit For
                                 End If
                             Next
                         End If
 
                         If Globle.mailRules.EmailsCheck = True Then
-                            If domain.Item(3) <> ConstHelper.isKey.yes Then
-                                For Each ema As String In Globle.mailRules.Emails
-                                    If (domain.Item(2).ToLower.Equals(ema)) Then
-                                        domain.Item(3) = ConstHelper.isKey.yes
+                            If row.Item(3) <> ConstHelper.isKey.yes Then
+                                For Each email As String In Globle.mailRules.Emails
+                                    If (row.Item(2).ToLower.Equals(email)) Then
+                                        row.Item(3) = ConstHelper.isKey.yes
                                     End If
                                 Next
                             End If
                         End If
-                        If domain.Item(3) = ConstHelper.isKey.No Then
-                            Dim ov As String = New System.Net.Mail.MailAddress(acm.PrimarySmtpAddress).Host
-                            If Not ov Is Nothing AndAlso Not domainslist.Contains(ov.ToLower()) Then
-                                domainslist.Add(ov.ToLower())
+                        If row.Item(3) = ConstHelper.isKey.No Then
+                            Dim host As String = New System.Net.Mail.MailAddress(exchangeUser.PrimarySmtpAddress).Host
+                            If Not host Is Nothing AndAlso Not domains.Contains(host.ToLower()) Then
+                                domains.Add(host.ToLower())
                             End If
                         End If
-                        domain.Item(5) = False
+                        row.Item(5) = False
                         Try
-                            domain.Item(8) = acm.CompanyName
-                            domain.Item(9) = acm.Department
-                            domain.Item(6) = acm.LastName
-                            domain.Item(7) = acm.FirstName
-                            domain.Item(5) = True
-                            domain.Item(10) = acm.Comments
-                            IsDual = False
+                            row.Item(8) = exchangeUser.CompanyName
+                            row.Item(9) = exchangeUser.Department
+                            row.Item(6) = exchangeUser.LastName
+                            row.Item(7) = exchangeUser.FirstName
+                            row.Item(5) = True
+                            row.Item(10) = exchangeUser.Comments
+                            notExchangeServer = False
                         Catch ex As Exception
 
                         End Try
-                        Domains.Rows.Add(domain)
+                        table.Rows.Add(row)
                     Else
                         ' A list's rows are its members', each checked and counted on its own.
-                        For Each item As NetOffice.OutlookApi.AddressEntry In action.Members
-                            GetActionsData(Domains, CType(item, NetOffice.OutlookApi.AddressEntry), internalNumber, emailNumber, allNumber, lxr, domainslist, IsDual)
+                        For Each item As NetOffice.OutlookApi.AddressEntry In entry.Members
+                            AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, recipientType, domains, notExchangeServer)
                         Next
                     End If
                 Else
-                    IsDual = True
+                    notExchangeServer = True
                 End If
             Else
-                domain.Item(1) = action.Name
-                domain.Item(2) = action.Address
+                row.Item(1) = entry.Name
+                row.Item(2) = entry.Address
                 If Globle.mailRules.DomainsCheck = True Then
-                    For Each doma As String In Globle.mailRules.Domains
-                        If domain.Item(2).ToLower Like String.Format("*@{0}", doma) Then
-                            domain.Item(3) = ConstHelper.isKey.yes
+                    For Each domain As String In Globle.mailRules.Domains
+                        If row.Item(2).ToLower Like String.Format("*@{0}", domain) Then
+                            row.Item(3) = ConstHelper.isKey.yes
                             Exit For
                         End If
                     Next
                 End If
 
                 If Globle.mailRules.EmailsCheck = True Then
-                    If domain.Item(3) <> ConstHelper.isKey.yes Then
-                        For Each ema As String In Globle.mailRules.Emails
-                            If (domain.Item(2).ToLower.Equals(ema)) Then
-                                domain.Item(3) = ConstHelper.isKey.yes
+                    If row.Item(3) <> ConstHelper.isKey.yes Then
+                        For Each email As String In Globle.mailRules.Emails
+                            If (row.Item(2).ToLower.Equals(email)) Then
+                                row.Item(3) = ConstHelper.isKey.yes
                             End If
                         Next
                     End If
                 End If
-                domain.Item(5) = False
-                Domains.Rows.Add(domain)
+                row.Item(5) = False
+                table.Rows.Add(row)
             End If
 
         End If

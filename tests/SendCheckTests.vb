@@ -261,7 +261,7 @@ Public Class SendCheckTests
     End Sub
 
     <Fact>
-    Public Sub ActionsDataKeepsDirectoryAddressesAndChecksAListsMembers()
+    Public Sub AddressEntryRowsKeepDirectoryAddressesAndCheckAListsMembers()
         UseNewDataFolder()
         Connect(New Application())
         Globle.mailRules = New MailRules(Globle.MailCheckSettingXml) With {.CheckExchangeServerMailAddress = True}
@@ -272,13 +272,13 @@ Public Class SendCheckTests
         Dim table As New DataTable()
         Array.ForEach(RecipientColumns, Sub(c) table.Columns.Add(c))
         Dim domains As New HashSet(Of String)
-        Dim actionsData = Sub(entry As AddressEntry)
-                              Dim args As Object() = {table, entry, 0, 0, 0, "1", domains, False}
-                              GetType(Addin).GetMethod("GetActionsData", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Addin(), args)
-                          End Sub
+        Dim addressEntryRows = Sub(entry As AddressEntry)
+                                   Dim args As Object() = {table, entry, 0, 0, 0, "1", domains, False}
+                                   GetType(Addin).GetMethod("AddAddressEntryRows", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Addin(), args)
+                               End Sub
 
-        actionsData(New AddressEntry(host.Session) With {.Type = "EX", .Name = "Old box", .Address = "/o=ex/cn=oldbox"})
-        actionsData(New AddressEntry(host.Session) With {.Name = "Sales", .Address = "sales@example.com",
+        addressEntryRows(New AddressEntry(host.Session) With {.Type = "EX", .Name = "Old box", .Address = "/o=ex/cn=oldbox"})
+        addressEntryRows(New AddressEntry(host.Session) With {.Name = "Sales", .Address = "sales@example.com",
                     .Members = New List(Of AddressEntry) From {New AddressEntry(host.Session) With {.Address = "jiro@example.com"}, New AddressEntry(host.Session) With {.Address = "mike@partner.example"}}})
 
         Assert.Equal({"Old box|/o=ex/cn=oldbox", "Jiro Sato|jiro@example.com", "Mike Brown|mike@partner.example"}, table.Rows.Cast(Of DataRow)().Select(Function(r) r(1) & "|" & r(2)))
