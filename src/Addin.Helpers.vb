@@ -9,20 +9,20 @@ Partial Public Class Addin
 #Region "private method..."
 
     Private Sub AddAddressEntryRows(ByRef table As DataTable, entry As NetOffice.OutlookApi.AddressEntry, ByRef internalNumber As Integer, ByRef emailNumber As Integer,
-                               ByRef allNumber As Integer, recipientType As String, ByRef domains As HashSet(Of String), ByRef notExchangeServer As Boolean)
+                               ByRef allNumber As Integer, category As String, ByRef domains As HashSet(Of String), ByRef notExchangeServer As Boolean)
         If Not entry.Type.ToLower() = "smtp" Then
 
             If entry.Members Is Nothing Then
                 Dim row As DataRow = table.NewRow
-                If recipientType = 1 Then
+                If category = 1 Then
                     row.Item(0) = "内部投稿数"
                     row.Item(4) = "iColor"
                     internalNumber += 1
-                ElseIf recipientType = 2 Then
+                ElseIf category = 2 Then
                     row.Item(0) = "Email投稿数"
                     row.Item(4) = "eColor"
                     emailNumber += 1
-                ElseIf recipientType = 3 Then
+                ElseIf category = 3 Then
                     row.Item(0) = "全部投稿数"
                     row.Item(4) = "aColor"
                     allNumber += 1
@@ -105,22 +105,22 @@ Partial Public Class Addin
 
             Else
                 For Each item As NetOffice.OutlookApi.AddressEntry In entry.Members
-                    AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, recipientType, domains, notExchangeServer)
+                    AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, category, domains, notExchangeServer)
                 Next
             End If
 
 
         ElseIf entry.Type.ToLower = "smtp" Then
             Dim row As DataRow = table.NewRow
-            If recipientType = 1 Then
+            If category = 1 Then
                 row.Item(0) = "内部投稿数"
                 row.Item(4) = "iColor"
                 internalNumber += 1
-            ElseIf recipientType = 2 Then
+            ElseIf category = 2 Then
                 row.Item(0) = "Email投稿数"
                 row.Item(4) = "eColor"
                 emailNumber += 1
-            ElseIf recipientType = 3 Then
+            ElseIf category = 3 Then
                 row.Item(0) = "全部投稿数"
                 row.Item(4) = "aColor"
                 allNumber += 1
@@ -185,7 +185,7 @@ Partial Public Class Addin
                     Else
                         ' A list's rows are its members', each checked and counted on its own.
                         For Each item As NetOffice.OutlookApi.AddressEntry In entry.Members
-                            AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, recipientType, domains, notExchangeServer)
+                            AddAddressEntryRows(table, item, internalNumber, emailNumber, allNumber, category, domains, notExchangeServer)
                         Next
                     End If
                 Else

@@ -124,22 +124,22 @@ Partial Public Class Addin
             ' members of a list on Cc are counted as Cc.
             While (mBufferAddressEntryQueue.Count <> 0)
                 Dim olEntry As AddressEntry = mBufferAddressEntryQueue.Dequeue()
-                Dim isThis As Boolean = True
-                Dim All As Object = Nothing
+                Dim membersReadable As Boolean = True
+                Dim members As Object = Nothing
                 ' An entry whose Members property throws is treated as a single address rather
                 ' than a list.
                 Try
-                    All = olEntry.Members
-                    isThis = True
+                    members = olEntry.Members
+                    membersReadable = True
                 Catch ex As Exception
-                    isThis = False
+                    membersReadable = False
                 End Try
-                If (isThis = False) Then
+                If (membersReadable = False) Then
                     Dim pRow As DataRow = table.NewRow
                     Me.FillRecipientRow(olEntry, mAddressRecipient.Type, mToAddressCount, mCcAddressCount, mBccAddressCount, domains, mNotExchangeServer, pRow)
                     table.Rows.Add(pRow)
                     Continue While
-                ElseIf (All Is Nothing) Then
+                ElseIf (members Is Nothing) Then
                     ' Entries with no members go to FillRecipientRow when their type is "smtp".
                     ' Directory entries go to FillExchangeRecipientRow, which can push more entries
                     ' onto the queue.
@@ -156,9 +156,9 @@ Partial Public Class Addin
                     End If
                 Else
                     ' A list gets no row of its own, and only its non-null members are queued.
-                    For Each all1 As AddressEntry In All
-                        If Not all1 Is Nothing Then
-                            mBufferAddressEntryQueue.Enqueue(all1)
+                    For Each member As AddressEntry In members
+                        If Not member Is Nothing Then
+                            mBufferAddressEntryQueue.Enqueue(member)
                         End If
                     Next
                 End If
@@ -169,15 +169,15 @@ Partial Public Class Addin
     Private Sub FillRecipientRow(olEntry As AddressEntry, mAddressType As String, ByRef mToAddressCount As Integer, ByRef mCcAddressCount As Integer, ByRef mBccAddressCount As Integer, ByRef domains As HashSet(Of String), ByRef mNotExchangeServer As Boolean, ByRef pRow As DataRow)
         ' The type is compared as a number: 1 is To, 2 is Cc and 3 is Bcc. Column 4 is "False"
         ' only for To. Any other value leaves columns 0 and 4 unset and changes no counter.
-        If mAddressType = 1 Then
+        If mAddressType = OlMailRecipientType.olTo Then
             pRow(0) = "To"
             pRow(4) = "False"
             mToAddressCount = (mToAddressCount + 1)
-        ElseIf mAddressType = 2 Then
+        ElseIf mAddressType = OlMailRecipientType.olCC Then
             pRow(0) = "Cc"
             pRow(4) = "True"
             mCcAddressCount = (mCcAddressCount + 1)
-        ElseIf (mAddressType = 3) Then
+        ElseIf (mAddressType = OlMailRecipientType.olBCC) Then
             pRow(0) = "Bcc"
             pRow(4) = "True"
             mBccAddressCount = (mBccAddressCount + 1)
@@ -262,15 +262,15 @@ Partial Public Class Addin
 
 
     Private Sub FillExchangeRecipientRow(olEntry As AddressEntry, mAddressType As String, ByRef mToAddressCount As Integer, ByRef mCcAddressCount As Integer, ByRef mBccAddressCount As Integer, ByRef domains As HashSet(Of String), ByRef mNotExchangeServer As Boolean, ByRef pRow As DataRow, ByRef mBufferAddressEntryQueue As Queue(Of AddressEntry), Optional ByVal parent As String = "")
-        If mAddressType = 1 Then
+        If mAddressType = OlMailRecipientType.olTo Then
             pRow(0) = "To"
             pRow(4) = "False"
             mToAddressCount = (mToAddressCount + 1)
-        ElseIf mAddressType = 2 Then
+        ElseIf mAddressType = OlMailRecipientType.olCC Then
             pRow(0) = "Cc"
             pRow(4) = "True"
             mCcAddressCount = (mCcAddressCount + 1)
-        ElseIf (mAddressType = 3) Then
+        ElseIf (mAddressType = OlMailRecipientType.olBCC) Then
             pRow(0) = "Bcc"
             pRow(4) = "True"
             mBccAddressCount = (mBccAddressCount + 1)
