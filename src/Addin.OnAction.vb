@@ -133,11 +133,11 @@ Partial Public Class Addin
                                             ' Parts beyond the second are dropped.
                                             If strArray.Length > 1 Then
                                                 If OutlookMail.Helper.Validator.isHankaku(full_name) Then
-                                                    first_name = strArray(0).ToString.Replace("<", "").Replace(">", "")
-                                                    last_name = strArray(1).ToString.Replace("<", "").Replace(">", "")
+                                                    first_name = strArray(0).Replace("<", "").Replace(">", "")
+                                                    last_name = strArray(1).Replace("<", "").Replace(">", "")
                                                 Else
-                                                    first_name = strArray(1).ToString.Replace("<", "").Replace(">", "")
-                                                    last_name = strArray(0).ToString.Replace("<", "").Replace(">", "")
+                                                    first_name = strArray(1).Replace("<", "").Replace(">", "")
+                                                    last_name = strArray(0).Replace("<", "").Replace(">", "")
                                                 End If
                                             Else
                                                 ' A single-word name becomes the last name with an
@@ -147,19 +147,15 @@ Partial Public Class Addin
                                             End If
 
                                         End If
-
-                                        Dim oContactItem As ContactItem = Nothing
                                         Dim contact As ContactItem = FindContactByEmail(primary_smtp_address)
                                         ' An existing contact is found only by its first e-mail
                                         ' address, matching as FindContactByEmail does.
                                         If Not contact Is Nothing Then
                                             If is_multi_yes_no = False Then
                                                 If is_all_yes = True Then
-                                                    Dim oContactItem_Merge As ContactItem = contact
-                                                    SaveContact(oContactItem_Merge, primary_smtp_address, first_name, last_name, full_name)
+                                                    SaveContact(contact, primary_smtp_address, first_name, last_name, full_name)
                                                 Else
-                                                    Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                                    SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                                    SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                                 End If
                                             Else
                                                 Dim result As Integer = MessageBox.Show(String.Format(My.Resources.ConfirmAddAddressInContect, primary_smtp_address), ResouceMessages.Info, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -173,8 +169,7 @@ Partial Public Class Addin
                                                                 is_multi_yes_no = True
                                                             End If
                                                         End If
-                                                        Dim oContactItem_Merge As ContactItem = contact
-                                                        SaveContact(oContactItem_Merge, primary_smtp_address, first_name, last_name, full_name)
+                                                        SaveContact(contact, primary_smtp_address, first_name, last_name, full_name)
                                                     Case CInt(MsgBoxResult.No)
                                                         is_all_yes = False
                                                         If _activeExplorer.Selection.Count > 1 Then
@@ -184,8 +179,7 @@ Partial Public Class Addin
                                                                 is_multi_yes_no = True
                                                             End If
                                                         End If
-                                                        Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                                        SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                                        SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                                     ' Cancel ends the whole run at once. Contacts
                                                     ' already saved stay saved, and no summary is shown.
                                                     Case Else
@@ -193,8 +187,7 @@ Partial Public Class Addin
                                                 End Select
                                             End If
                                         Else
-                                            Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                            SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                            SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                         End If
 
                                         ' This counts every sender and recipient processed, not
@@ -222,11 +215,11 @@ Partial Public Class Addin
 
                                             If strArray.Length > 1 Then
                                                 If OutlookMail.Helper.Validator.isHankaku(full_name) Then
-                                                    first_name = strArray(0).ToString.Replace("<", "").Replace(">", "")
-                                                    last_name = strArray(1).ToString.Replace("<", "").Replace(">", "")
+                                                    first_name = strArray(0).Replace("<", "").Replace(">", "")
+                                                    last_name = strArray(1).Replace("<", "").Replace(">", "")
                                                 Else
-                                                    first_name = strArray(1).ToString.Replace("<", "").Replace(">", "")
-                                                    last_name = strArray(0).ToString.Replace("<", "").Replace(">", "")
+                                                    first_name = strArray(1).Replace("<", "").Replace(">", "")
+                                                    last_name = strArray(0).Replace("<", "").Replace(">", "")
                                                 End If
                                             Else
                                                 last_name = full_name.Replace("<", "").Replace(">", "")
@@ -237,11 +230,9 @@ Partial Public Class Addin
                                             If Not contact Is Nothing Then
                                                 If is_multi_yes_no = False Then
                                                     If is_all_yes = True Then
-                                                        Dim oContactItem_Merge As ContactItem = contact
-                                                        SaveContact(oContactItem_Merge, primary_smtp_address, first_name, last_name, full_name)
+                                                        SaveContact(contact, primary_smtp_address, first_name, last_name, full_name)
                                                     Else
-                                                        Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                                        SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                                        SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                                     End If
                                                 Else
                                                     Dim result As Integer = MessageBox.Show(String.Format(My.Resources.ConfirmAddAddressInContect, primary_smtp_address), ResouceMessages.Info, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -258,8 +249,7 @@ Partial Public Class Addin
                                                                     is_multi_yes_no = True
                                                                 End If
                                                             End If
-                                                            Dim oContactItem_Merge As ContactItem = contact
-                                                            SaveContact(oContactItem_Merge, primary_smtp_address, first_name, last_name, full_name)
+                                                            SaveContact(contact, primary_smtp_address, first_name, last_name, full_name)
                                                         Case CInt(MsgBoxResult.No)
                                                             is_all_yes = False
                                                             If count_of_select_mail > 1 Then
@@ -269,15 +259,13 @@ Partial Public Class Addin
                                                                     is_multi_yes_no = True
                                                                 End If
                                                             End If
-                                                            Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                                            SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                                            SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                                         Case Else
                                                             Return
                                                     End Select
                                                 End If
                                             Else
-                                                Dim oContactItem_New As ContactItem = _outlookApplication.CreateItem(OlItemType.olContactItem)
-                                                SaveContact(oContactItem_New, primary_smtp_address, first_name, last_name, full_name)
+                                                SaveContact(_outlookApplication.CreateItem(OlItemType.olContactItem), primary_smtp_address, first_name, last_name, full_name)
                                             End If
 
                                             count_of_select_mail = count_of_select_mail + 1
@@ -315,17 +303,17 @@ Partial Public Class Addin
     ''' merged. Nothing is done when the item is Nothing.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Private Sub SaveContact(ByRef oContactItem_New As NetOffice.OutlookApi.ContactItem, primary_smtp_address As String, first_name As String, last_name As String, full_name As String)
-        If Not IsNothing(oContactItem_New) Then
-            oContactItem_New.Email1Address = primary_smtp_address
-            oContactItem_New.FirstName = first_name
-            oContactItem_New.LastName = last_name
-            oContactItem_New.Email1DisplayName = full_name
-            oContactItem_New.Save()
+    Private Sub SaveContact(ByRef contactItem As NetOffice.OutlookApi.ContactItem, primary_smtp_address As String, first_name As String, last_name As String, full_name As String)
+        If Not IsNothing(contactItem) Then
+            contactItem.Email1Address = primary_smtp_address
+            contactItem.FirstName = first_name
+            contactItem.LastName = last_name
+            contactItem.Email1DisplayName = full_name
+            contactItem.Save()
 
             ' The COM object is released after saving. The caller's item must not be used after
             ' this call.
-            ReleaseComObject(oContactItem_New)
+            ReleaseComObject(contactItem)
         End If
     End Sub
 
