@@ -156,11 +156,7 @@ Public Class DialogNewMailItem
         Try
             ' Only an existing folder is passed to the shell to open.
             If System.IO.Directory.Exists(LinkLabelTemplatePath.Text) Then
-                Using Process As Process = New Process
-                    Process.Start(LinkLabelTemplatePath.Text)
-
-
-                End Using
+                Process.Start(LinkLabelTemplatePath.Text)
             End If
         Catch ex As Exception
             ShowMessage("", ex, False)
@@ -169,9 +165,7 @@ Public Class DialogNewMailItem
 
     Private Sub LinkLabelHelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
         Try
-            Using Process As Process = New Process
-                Process.Start(HelpUrl)
-            End Using
+            Process.Start(HelpUrl)
         Catch ex As Exception
             ShowMessage("", ex, False)
         End Try

@@ -111,7 +111,6 @@ Public Class FormMailCheckResult
                     Directory.CreateDirectory(Path.Combine(Globle.DataFolder, FolderDataName))
                     Directory.CreateDirectory(Path.Combine(Globle.DataFolder, FolderTempName))
 
-                    Dim os As OperatingSystem = Environment.OSVersion
                     Dim codepage As System.Text.Encoding
 
                     If (compressionDialog.ComboBoxCodePage.SelectedValue = 0) Then
@@ -145,7 +144,6 @@ Public Class FormMailCheckResult
                             If File.Exists(attfullpath) Then
                                 FilesList.Add(attfullpath)
 
-                                Dim thisFile As FileInfo = New FileInfo(attfullpath)
                                 zipfile.AddFile(attfullpath, "")
 
                                 att.Delete()
@@ -245,9 +243,7 @@ Public Class FormMailCheckResult
 
     Private Sub LinkLabelHelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
         Try
-            Using myProcess As Process = New Diagnostics.Process()
-                Process.Start("""" + Globle.ReportTmpFile + """")
-            End Using
+            Process.Start("""" + Globle.ReportTmpFile + """")
 
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
@@ -320,9 +316,7 @@ Public Class FormMailCheckResult
 
             Thread.Sleep(100)
 
-            Using myProcess As Process = New Diagnostics.Process()
-                Process.Start(Path.Combine(Globle.DataFolder, ReportTmpFileName))
-            End Using
+            Process.Start(Path.Combine(Globle.DataFolder, ReportTmpFileName))
 
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
@@ -343,9 +337,7 @@ Public Class FormMailCheckResult
                     target = String.Format(LinkDetail, DataGridViewError.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                 End If
 
-                Using myProcess As Process = New Diagnostics.Process()
-                    Process.Start(target)
-                End Using
+                Process.Start(target)
             Catch ex As Exception
                 Globle.ShowMessage("", ex)
             End Try

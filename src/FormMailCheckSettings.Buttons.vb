@@ -62,9 +62,7 @@ Partial Public Class FormMailCheckSettings
 
        Private Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelHelp.LinkClicked
            Try
-			Using PrC As New System.Diagnostics.Process()
-                   Process.Start("https://help.example/mail-check-settings")
-               End Using
+               Process.Start("https://help.example/mail-check-settings")
 
            Catch ex As Exception
                Globle.ShowMessage("", ex, False)

@@ -52,13 +52,11 @@ Partial Public Class FormMailCheckSettings
             Dim emailsArry As String() = {"Email", NoMissAddinResources.UserId, NoMissAddinResources.AlternateDomain}
             Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.Emails, emailsArry, dtEmails)
 
-            Dim dtPass As DataTable = New DataTable
-            Dim passArry As String() = emailsArry
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustCCEmails, passArry, dtPass)
+            Dim dtMustCC As DataTable = New DataTable
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustCCEmails, emailsArry, dtMustCC)
 
-            Dim dtbcc As DataTable = New DataTable
-            Dim bccArry As String() = emailsArry
-            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustBCCEmails, bccArry, dtbcc)
+            Dim dtMustBCC As DataTable = New DataTable
+            Globle.mailRules.CreateDatatableByXmlPath(xmlDoc, NoMissAddinResources.MustBCCEmails, emailsArry, dtMustBCC)
 
 
             '邮件发送发送的时间
@@ -133,12 +131,12 @@ Partial Public Class FormMailCheckSettings
             '必须抄送
             CheckBoxMustCC.Checked = Globle.mailRules.MustCCCheck
             CheckBoxMustCCOnlyOuter.Checked = Globle.mailRules.MustCCOnlyOuter
-            DataGridViewMustCC.DataSource = AsGridColumns(dtPass)
+            DataGridViewMustCC.DataSource = AsGridColumns(dtMustCC)
 
             '必须密送
             CheckBoxMustBCC.Checked = Globle.mailRules.MustBCCCheck
             CheckBoxMustBCCOnlyOuter.Checked = Globle.mailRules.MustBCCOnlyOuter
-            DataGridViewMustBCC.DataSource = AsGridColumns(dtbcc)
+            DataGridViewMustBCC.DataSource = AsGridColumns(dtMustBCC)
 
             '外部回复
             CheckBoxDefaultReplyOuter.Checked = Globle.mailRules.DefaultReplyOuterCheck
