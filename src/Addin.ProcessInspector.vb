@@ -151,9 +151,9 @@ Partial Public Class Addin
                     ' Only To recipients are counted. Later branches treat a mail with zero To
                     ' recipients differently from one with some.
                     Dim innerCount As Integer = 0
-                    newMailItemTable.Columns.Add(E.名字)
-                    newMailItemTable.Columns.Add(E.邮箱)
-                    newMailItemTable.Columns.Add(E.检查)
+                    newMailItemTable.Columns.Add(RecipientTable.名字)
+                    newMailItemTable.Columns.Add(RecipientTable.邮箱)
+                    newMailItemTable.Columns.Add(RecipientTable.检查)
 
                     Dim recipients = mailItem.Recipients
                     For i = 1 To recipients.Count
@@ -163,43 +163,43 @@ Partial Public Class Addin
                         ' A recipient of any other type leaves the name column empty.
                         If recipient.Type = OlMailRecipientType.olTo Then
 
-                            row2(E.名字) = E.To_
+                            row2(RecipientTable.名字) = RecipientTable.To_
                             innerCount = innerCount + 1
                         ElseIf recipient.Type = OlMailRecipientType.olCC Then
 
-                            row2(E.名字) = E.CC
+                            row2(RecipientTable.名字) = RecipientTable.CC
                         ElseIf recipient.Type = OlMailRecipientType.olBCC Then
 
-                            row2(E.名字) = E.BCC
+                            row2(RecipientTable.名字) = RecipientTable.BCC
 
                         End If
                         ' The check column ends up as one of three values. It is "" when the
-                        ' domain check is off, E.NONE when the domain check finds no match, and
-                        ' E.NO when a domain or email rule matches.
-                        row2(E.检查) = ""
+                        ' domain check is off, RecipientTable.NONE when the domain check finds no match, and
+                        ' RecipientTable.NO when a domain or email rule matches.
+                        row2(RecipientTable.检查) = ""
                         If mailRules.DomainsCheck Then
-                            row2(E.检查) = E.NONE
+                            row2(RecipientTable.检查) = RecipientTable.NONE
                             For Each domain In mailRules.Domains
                                 If recipient.Address.ToLower Like $"*@*{domain}*" Then
-                                    row2(E.检查) = E.NO
+                                    row2(RecipientTable.检查) = RecipientTable.NO
                                     Exit For
                                 End If
                             Next
                         End If
                         If mailRules.EmailsCheck Then
                             ' When the domain check is off, a To recipient with no email match
-                            ' keeps "". That value is never E.NONE, so it never marks the mail as
+                            ' keeps "". That value is never RecipientTable.NONE, so it never marks the mail as
                             ' outer.
-                            If row2(E.检查) <> E.NO Then
+                            If row2(RecipientTable.检查) <> RecipientTable.NO Then
                                 For Each email In mailRules.Emails
                                     If recipient.Address.ToLower.Equals(email) Then
-                                        row2(E.检查) = E.NO
+                                        row2(RecipientTable.检查) = RecipientTable.NO
                                     End If
                                 Next
                             End If
 
                         End If
-                        row2(E.邮箱) = recipient.Address
+                        row2(RecipientTable.邮箱) = recipient.Address
                         newMailItemTable.Rows.Add(row2)
 
                     Next
@@ -212,7 +212,7 @@ Partial Public Class Addin
                     For Each row In newMailItemTable.Rows
                         ' Only To recipients decide whether the mail is outer. CC and BCC
                         ' recipients never count.
-                        If row(E.名字) = E.To_ And row(E.检查) = E.NONE Then
+                        If row(RecipientTable.名字) = RecipientTable.To_ And row(RecipientTable.检查) = RecipientTable.NONE Then
                             isOuterMail = True
                             Exit For
                         End If
@@ -232,10 +232,10 @@ Partial Public Class Addin
                         ' When both template flags are set, the new-mail template key wins even
                         ' for a reply.
                         If mailRules.NewMessageTemplateCheck Then
-                            f.TemplatePathKey = N.新建邮件模板
+                            f.TemplatePathKey = TemplatePathKeys.新建邮件模板
                         ElseIf mailRules.ReplyMessageTemplateCheck Then
 
-                            f.TemplatePathKey = N.回复邮件模板
+                            f.TemplatePathKey = TemplatePathKeys.回复邮件模板
 
                         End If
 
@@ -277,7 +277,7 @@ Partial Public Class Addin
                                     ' Returning here skips the required CC/BCC additions for this
                                     ' mail.
                                     If Not File.Exists(f.SelectedTemplatePath) Then
-                                        ShowMessage(String.Format(G.找不到邮件模板文件, f.SelectedTemplatePath), Nothing, False)
+                                        ShowMessage(String.Format(TemplateMessages.找不到邮件模板文件, f.SelectedTemplatePath), Nothing, False)
                                         Return
                                     End If
 
@@ -371,8 +371,8 @@ Partial Public Class Addin
                                         ' lowercased but the required address is compared as
                                         ' stored.
                                         For Each row In newMailItemTable.Rows
-                                            If row(E.名字) = E.CC AndAlso
-                                                email = row(E.邮箱).ToString.ToLower Then
+                                            If row(RecipientTable.名字) = RecipientTable.CC AndAlso
+                                                email = row(RecipientTable.邮箱).ToString.ToLower Then
                                                 ccIsMatch = True
                                                 Exit For
                                             End If
@@ -395,8 +395,8 @@ Partial Public Class Addin
 
                                         Dim bccIsMatch As Boolean = False
                                         For Each row In newMailItemTable.Rows
-                                            If row(E.名字) = E.BCC AndAlso
-                                                email = row(E.邮箱).ToString.ToLower Then
+                                            If row(RecipientTable.名字) = RecipientTable.BCC AndAlso
+                                                email = row(RecipientTable.邮箱).ToString.ToLower Then
                                                 bccIsMatch = True
                                                 Exit For
                                             End If
@@ -422,7 +422,7 @@ Partial Public Class Addin
                                     Dim files As String() = finalAttachments.Split(New Char() {";"c}).Select(Function(entry) entry.Trim()).Where(Function(entry) entry <> "").ToArray()
                                     For Each file1 In files
                                         If Not File.Exists(file1.Trim()) Then
-                                            ShowMessage(String.Format(G.找不到邮件模板文件, file1), Nothing, False)
+                                            ShowMessage(String.Format(TemplateMessages.找不到邮件模板文件, file1), Nothing, False)
 
                                             '出个编辑窗
                                             Dim form As New FormEditMailTemplate(f.SelectedTemplatePath, True)
@@ -459,8 +459,8 @@ Partial Public Class Addin
 
                             Dim ccIsMatch As Boolean = False
                             For Each row In newMailItemTable.Rows
-                                If row(E.名字) = E.CC AndAlso
-                                    email = row(E.邮箱).ToString.ToLower Then
+                                If row(RecipientTable.名字) = RecipientTable.CC AndAlso
+                                    email = row(RecipientTable.邮箱).ToString.ToLower Then
                                     ccIsMatch = True
                                     Exit For
                                 End If
@@ -477,8 +477,8 @@ Partial Public Class Addin
                         For Each email In mailRules.MustBCCEmails
                             Dim bccIsMatch As Boolean = False
                             For Each row In newMailItemTable.Rows
-                                If row(E.名字) = E.BCC AndAlso
-                                    email = row(E.邮箱).ToString.ToLower Then
+                                If row(RecipientTable.名字) = RecipientTable.BCC AndAlso
+                                    email = row(RecipientTable.邮箱).ToString.ToLower Then
                                     bccIsMatch = True
                                     Exit For
                                 End If

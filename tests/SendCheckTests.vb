@@ -216,17 +216,17 @@ Public Class SendCheckTests
         UseNewDataFolder()
         Connect(New Application())
         Registry.CurrentUser.DeleteSubKeyTree("Software\OutlookNoMissAddin\TemplatePath", False)
-        Dim dialog As New DialogNewMailItem With {.TemplatePathKey = Helper.N.新建邮件模板}
+        Dim dialog As New DialogNewMailItem With {.TemplatePathKey = Helper.TemplatePathKeys.新建邮件模板}
         dialog.Show()
         Assert.Equal({"Internal notice", "New customer"}, dialog.ListBoxTemplate.Items.Cast(Of String)())
         dialog.ListBoxTemplate.SelectedIndex = 1
         dialog.OK_Button.PerformClick()
         Dim folder = Path.Combine(Globle.OutlookTemplateFolder, "NomissTemplates")
         Assert.Equal(Path.Combine(folder, "New customer.xml"), dialog.SelectedTemplatePath)
-        Assert.Equal(folder, Registry.CurrentUser.OpenSubKey("Software\OutlookNoMissAddin\TemplatePath").GetValue(Helper.N.新建邮件模板))
+        Assert.Equal(folder, Registry.CurrentUser.OpenSubKey("Software\OutlookNoMissAddin\TemplatePath").GetValue(Helper.TemplatePathKeys.新建邮件模板))
 
-        Registry.CurrentUser.OpenSubKey("Software\OutlookNoMissAddin\TemplatePath", True).SetValue(Helper.N.新建邮件模板, Path.Combine(Globle.OutlookTemplateFolder, "Projects"))
-        Dim other As New DialogNewMailItem With {.TemplatePathKey = Helper.N.新建邮件模板}
+        Registry.CurrentUser.OpenSubKey("Software\OutlookNoMissAddin\TemplatePath", True).SetValue(Helper.TemplatePathKeys.新建邮件模板, Path.Combine(Globle.OutlookTemplateFolder, "Projects"))
+        Dim other As New DialogNewMailItem With {.TemplatePathKey = Helper.TemplatePathKeys.新建邮件模板}
         other.Show()
         Assert.Equal({"Project kickoff"}, other.ListBoxTemplate.Items.Cast(Of String)())
 

@@ -1,7 +1,7 @@
 Namespace Helper
 
     ''' <summary>Column names and values of the recipient table ProcessInspector builds.</summary>
-    Public NotInheritable Class E
+    Public NotInheritable Class RecipientTable
         Public Const 名字 As String = "名字"
         Public Const 邮箱 As String = "邮箱"
         Public Const 检查 As String = "检查"
@@ -15,12 +15,12 @@ Namespace Helper
     End Class
 
     ''' <summary>Registry value names under which DialogNewMailItem keeps its template folders.</summary>
-    Public NotInheritable Class N
+    Public NotInheritable Class TemplatePathKeys
         Public Const 新建邮件模板 As String = "新建邮件模板"
         Public Const 回复邮件模板 As String = "回复邮件模板"
     End Class
 
-    Public NotInheritable Class G
+    Public NotInheritable Class TemplateMessages
         Public Const 找不到邮件模板文件 As String = "找不到邮件模板文件: {0}"
     End Class
 
