@@ -8,54 +8,54 @@ Partial Public Class Addin
         ' The five TO lists, and likewise the five CC lists, are filled together so that one index
         ' refers to the same recipient in each; the join loops rely on this.
         Dim to_item_name As New List(Of String)
-        Dim to_item_email_address As New List(Of String)
-        Dim to_item_recipient_type As New List(Of String)
-        Dim to_item_entry_id As New List(Of String)
-        Dim to_item_event_entry_id As New List(Of String)
+        Dim to_item_type As New List(Of String)
+        Dim to_item_company As New List(Of String)
+        Dim to_item_department As New List(Of String)
+        Dim to_item_job_title As New List(Of String)
 
         Dim cc_item_name As New List(Of String)
-        Dim cc_item_email_address As New List(Of String)
-        Dim cc_item_recipient_type As New List(Of String)
-        Dim cc_item_entry_id As New List(Of String)
-        Dim cc_item_event_entry_id As New List(Of String)
+        Dim cc_item_type As New List(Of String)
+        Dim cc_item_company As New List(Of String)
+        Dim cc_item_department As New List(Of String)
+        Dim cc_item_job_title As New List(Of String)
 
         For Each recip As NetOffice.OutlookApi.Recipient In mailItem.Recipients
 
             Dim ret_name As String = ""
-            Dim ret_email_address As String = ""
+            Dim ret_type As String = ""
             Dim ret_cc_name As String = ""
-            Dim ret_cc_email_address As String = ""
-            Dim ret_recipient_type As String = ""
-            Dim ret_entry_id As String = ""
-            Dim ret_event_entry_id As String = ""
-            Dim ret_cc_recipient_type As String = ""
-            Dim ret_cc_entry_id As String = ""
-            Dim ret_cc_event_entry_id As String = ""
+            Dim ret_cc_type As String = ""
+            Dim ret_company As String = ""
+            Dim ret_department As String = ""
+            Dim ret_job_title As String = ""
+            Dim ret_cc_company As String = ""
+            Dim ret_cc_department As String = ""
+            Dim ret_cc_job_title As String = ""
 
             ' One recipient can yield both a TO entry and a CC entry, and each is kept
             ' independently of the other.
-            GetCompanyname(recip, ret_name, ret_email_address, ret_cc_name, ret_cc_email_address, ret_recipient_type, _
-                 ret_entry_id, ret_event_entry_id, ret_cc_recipient_type, ret_cc_entry_id, ret_cc_event_entry_id)
+            GetCompanyname(recip, ret_name, ret_type, ret_cc_name, ret_cc_type, ret_company, _
+                 ret_department, ret_job_title, ret_cc_company, ret_cc_department, ret_cc_job_title)
 
 
             ' The entry is kept when any of its five fields is non-blank after trimming; the
             ' stored values are not trimmed.
-            If ret_name.Trim() = "" And ret_email_address.Trim() = "" And ret_recipient_type.Trim() = "" And ret_entry_id.Trim() = "" And ret_event_entry_id.Trim() = "" Then
+            If ret_name.Trim() = "" And ret_type.Trim() = "" And ret_company.Trim() = "" And ret_department.Trim() = "" And ret_job_title.Trim() = "" Then
             Else
                 to_item_name.Add(ret_name)
-                to_item_email_address.Add(ret_email_address)
-                to_item_recipient_type.Add(ret_recipient_type)
-                to_item_entry_id.Add(ret_entry_id)
-                to_item_event_entry_id.Add(ret_event_entry_id)
+                to_item_type.Add(ret_type)
+                to_item_company.Add(ret_company)
+                to_item_department.Add(ret_department)
+                to_item_job_title.Add(ret_job_title)
             End If
 
-            If ret_cc_name.Trim() = "" And ret_cc_email_address.Trim() = "" And ret_cc_recipient_type.Trim() = "" And ret_cc_entry_id.Trim() = "" And ret_cc_event_entry_id.Trim() = "" Then
+            If ret_cc_name.Trim() = "" And ret_cc_type.Trim() = "" And ret_cc_company.Trim() = "" And ret_cc_department.Trim() = "" And ret_cc_job_title.Trim() = "" Then
             Else
                 cc_item_name.Add(ret_cc_name)
-                cc_item_email_address.Add(ret_cc_email_address)
-                cc_item_recipient_type.Add(ret_cc_recipient_type)
-                cc_item_entry_id.Add(ret_cc_entry_id)
-                cc_item_event_entry_id.Add(ret_cc_event_entry_id)
+                cc_item_type.Add(ret_cc_type)
+                cc_item_company.Add(ret_cc_company)
+                cc_item_department.Add(ret_cc_department)
+                cc_item_job_title.Add(ret_cc_job_title)
             End If
 
         Next
@@ -64,19 +64,19 @@ Partial Public Class Addin
 
             'TO
             Dim to_name As New System.Text.StringBuilder("")
-            Dim to_email_address As New System.Text.StringBuilder("")
-            Dim to_recipient_type As New System.Text.StringBuilder("")
-            Dim to_entry_id As New System.Text.StringBuilder("")
-            Dim to_event_entry_id As New System.Text.StringBuilder("")
+            Dim to_type As New System.Text.StringBuilder("")
+            Dim to_company As New System.Text.StringBuilder("")
+            Dim to_department As New System.Text.StringBuilder("")
+            Dim to_job_title As New System.Text.StringBuilder("")
 
-            Dim to_type_name As New System.Text.StringBuilder("")
-            Dim to_type_entry_name As New System.Text.StringBuilder("")
-            Dim to_type_email As New System.Text.StringBuilder("")
-            Dim to_type_entry_email As New System.Text.StringBuilder("")
-            Dim to_type_name_event As New System.Text.StringBuilder("")
-            Dim to_type_entry_name_event As New System.Text.StringBuilder("")
-            Dim to_name_event As New System.Text.StringBuilder("")
-            Dim to_entry_name_event As New System.Text.StringBuilder("")
+            Dim to_company_name As New System.Text.StringBuilder("")
+            Dim to_company_department_name As New System.Text.StringBuilder("")
+            Dim to_company_type As New System.Text.StringBuilder("")
+            Dim to_company_department_type As New System.Text.StringBuilder("")
+            Dim to_company_name_job_title As New System.Text.StringBuilder("")
+            Dim to_company_department_name_job_title As New System.Text.StringBuilder("")
+            Dim to_name_job_title As New System.Text.StringBuilder("")
+            Dim to_department_name_job_title As New System.Text.StringBuilder("")
 
             For index As Integer = 0 To to_item_name.Count - 1
 
@@ -90,22 +90,22 @@ Partial Public Class Addin
                 End If
 
                 to_name.Append(to_item_name(index)).Append(symbol)
-                to_email_address.Append(to_item_email_address(index)).Append(symbol)
-                to_recipient_type.Append(to_item_recipient_type(index)).Append(symbol)
-                to_entry_id.Append(to_item_entry_id(index)).Append(symbol)
-                to_event_entry_id.Append(to_item_event_entry_id(index)).Append(symbol)
+                to_type.Append(to_item_type(index)).Append(symbol)
+                to_company.Append(to_item_company(index)).Append(symbol)
+                to_department.Append(to_item_department(index)).Append(symbol)
+                to_job_title.Append(to_item_job_title(index)).Append(symbol)
 
-                ' Name and event entry id are joined with no separator between them, while the
-                ' composite forms put "@" between type, entry id and name or address.
-                to_name_event.Append(to_item_name(index)).Append(to_item_event_entry_id(index)).Append(symbol)
-                to_entry_name_event.Append(to_item_entry_id(index)).Append("@").Append(to_item_name(index)).Append(to_item_event_entry_id(index)).Append(symbol)
+                ' Name and job title are joined with no separator between them, while the
+                ' composite forms put "@" between company, department and name or type.
+                to_name_job_title.Append(to_item_name(index)).Append(to_item_job_title(index)).Append(symbol)
+                to_department_name_job_title.Append(to_item_department(index)).Append("@").Append(to_item_name(index)).Append(to_item_job_title(index)).Append(symbol)
 
-                to_type_name.Append(to_item_recipient_type(index)).Append("@").Append(to_item_name(index)).Append(symbol)
-                to_type_entry_name.Append(to_item_recipient_type(index)).Append("@").Append(to_item_entry_id(index)).Append("@").Append(to_item_name(index)).Append(symbol)
-                to_type_email.Append(to_item_recipient_type(index)).Append("@").Append(to_item_email_address(index)).Append(symbol)
-                to_type_entry_email.Append(to_item_recipient_type(index)).Append("@").Append(to_item_entry_id(index)).Append("@").Append(to_item_email_address(index)).Append(symbol)
-                to_type_name_event.Append(to_item_recipient_type(index)).Append("@").Append(to_item_name(index)).Append(to_item_event_entry_id(index)).Append(symbol)
-                to_type_entry_name_event.Append(to_item_recipient_type(index)).Append("@").Append(to_item_entry_id(index)).Append("@").Append(to_item_name(index)).Append(to_item_event_entry_id(index)).Append(symbol)
+                to_company_name.Append(to_item_company(index)).Append("@").Append(to_item_name(index)).Append(symbol)
+                to_company_department_name.Append(to_item_company(index)).Append("@").Append(to_item_department(index)).Append("@").Append(to_item_name(index)).Append(symbol)
+                to_company_type.Append(to_item_company(index)).Append("@").Append(to_item_type(index)).Append(symbol)
+                to_company_department_type.Append(to_item_company(index)).Append("@").Append(to_item_department(index)).Append("@").Append(to_item_type(index)).Append(symbol)
+                to_company_name_job_title.Append(to_item_company(index)).Append("@").Append(to_item_name(index)).Append(to_item_job_title(index)).Append(symbol)
+                to_company_department_name_job_title.Append(to_item_company(index)).Append("@").Append(to_item_department(index)).Append("@").Append(to_item_name(index)).Append(to_item_job_title(index)).Append(symbol)
 
             Next
 
@@ -115,20 +115,20 @@ Partial Public Class Addin
                 ' Hashtable.Add throws if a key is already present, so data must arrive without
                 ' these keys and every lookup id here must give a distinct key.
                 data.Add(StringResources.StringLookup.GetString(11226), to_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(11252), to_email_address.ToString)
-                data.Add(StringResources.StringLookup.GetString(11290), to_recipient_type.ToString)
-                data.Add(StringResources.StringLookup.GetString(11322), to_entry_id.ToString)
-                data.Add(StringResources.StringLookup.GetString(11352), to_event_entry_id.ToString)
+                data.Add(StringResources.StringLookup.GetString(11252), to_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(11290), to_company.ToString)
+                data.Add(StringResources.StringLookup.GetString(11322), to_department.ToString)
+                data.Add(StringResources.StringLookup.GetString(11352), to_job_title.ToString)
 
-                data.Add(StringResources.StringLookup.GetString(11378), to_name_event.ToString)
-                data.Add(StringResources.StringLookup.GetString(11422), to_entry_name_event.ToString)
+                data.Add(StringResources.StringLookup.GetString(11378), to_name_job_title.ToString)
+                data.Add(StringResources.StringLookup.GetString(11422), to_department_name_job_title.ToString)
 
-                data.Add(StringResources.StringLookup.GetString(11488), to_type_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(11538), to_type_entry_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(11610), to_type_email.ToString)
-                data.Add(StringResources.StringLookup.GetString(11672), to_type_entry_email.ToString)
-                data.Add(StringResources.StringLookup.GetString(11756), to_type_name_event.ToString)
-                data.Add(StringResources.StringLookup.GetString(11824), to_type_entry_name_event.ToString)
+                data.Add(StringResources.StringLookup.GetString(11488), to_company_name.ToString)
+                data.Add(StringResources.StringLookup.GetString(11538), to_company_department_name.ToString)
+                data.Add(StringResources.StringLookup.GetString(11610), to_company_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(11672), to_company_department_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(11756), to_company_name_job_title.ToString)
+                data.Add(StringResources.StringLookup.GetString(11824), to_company_department_name_job_title.ToString)
             End If
         Else
             ' With no TO recipients every TO key is still added, holding an empty string, so later
@@ -156,19 +156,19 @@ Partial Public Class Addin
 
             'CC
             Dim cc_name As New System.Text.StringBuilder("")
-            Dim cc_email_address As New System.Text.StringBuilder("")
-            Dim cc_recipient_type As New System.Text.StringBuilder("")
-            Dim cc_entry_id As New System.Text.StringBuilder("")
-            Dim cc_event_entry_id As New System.Text.StringBuilder("")
+            Dim cc_type As New System.Text.StringBuilder("")
+            Dim cc_company As New System.Text.StringBuilder("")
+            Dim cc_department As New System.Text.StringBuilder("")
+            Dim cc_job_title As New System.Text.StringBuilder("")
 
-            Dim cc_type_name As New System.Text.StringBuilder("")
-            Dim cc_type_entry_name As New System.Text.StringBuilder("")
-            Dim cc_type_email As New System.Text.StringBuilder("")
-            Dim cc_type_entry_email As New System.Text.StringBuilder("")
-            Dim cc_type_name_event As New System.Text.StringBuilder("")
-            Dim cc_type_entry_name_event As New System.Text.StringBuilder("")
-            Dim cc_name_event As New System.Text.StringBuilder("")
-            Dim cc_entry_name_event As New System.Text.StringBuilder("")
+            Dim cc_company_name As New System.Text.StringBuilder("")
+            Dim cc_company_department_name As New System.Text.StringBuilder("")
+            Dim cc_company_type As New System.Text.StringBuilder("")
+            Dim cc_company_department_type As New System.Text.StringBuilder("")
+            Dim cc_company_name_job_title As New System.Text.StringBuilder("")
+            Dim cc_company_department_name_job_title As New System.Text.StringBuilder("")
+            Dim cc_name_job_title As New System.Text.StringBuilder("")
+            Dim cc_department_name_job_title As New System.Text.StringBuilder("")
 
             For index As Integer = 0 To cc_item_name.Count - 1
 
@@ -180,39 +180,39 @@ Partial Public Class Addin
                 End If
 
                 cc_name.Append(cc_item_name(index)).Append(symbol)
-                cc_email_address.Append(cc_item_email_address(index)).Append(symbol)
-                cc_recipient_type.Append(cc_item_recipient_type(index)).Append(symbol)
-                cc_entry_id.Append(cc_item_entry_id(index)).Append(symbol)
-                cc_event_entry_id.Append(cc_item_event_entry_id(index)).Append(symbol)
+                cc_type.Append(cc_item_type(index)).Append(symbol)
+                cc_company.Append(cc_item_company(index)).Append(symbol)
+                cc_department.Append(cc_item_department(index)).Append(symbol)
+                cc_job_title.Append(cc_item_job_title(index)).Append(symbol)
 
-                cc_name_event.Append(cc_item_name(index)).Append(cc_item_event_entry_id(index)).Append(symbol)
-                cc_entry_name_event.Append(cc_item_entry_id(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_event_entry_id(index)).Append(symbol)
+                cc_name_job_title.Append(cc_item_name(index)).Append(cc_item_job_title(index)).Append(symbol)
+                cc_department_name_job_title.Append(cc_item_department(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_job_title(index)).Append(symbol)
 
-                cc_type_name.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_name(index)).Append(symbol)
-                cc_type_entry_name.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_entry_id(index)).Append("@").Append(cc_item_name(index)).Append(symbol)
-                cc_type_email.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_email_address(index)).Append(symbol)
-                cc_type_entry_email.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_entry_id(index)).Append("@").Append(cc_item_email_address(index)).Append(symbol)
-                cc_type_name_event.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_event_entry_id(index)).Append(symbol)
-                cc_type_entry_name_event.Append(cc_item_recipient_type(index)).Append("@").Append(cc_item_entry_id(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_event_entry_id(index)).Append(symbol)
+                cc_company_name.Append(cc_item_company(index)).Append("@").Append(cc_item_name(index)).Append(symbol)
+                cc_company_department_name.Append(cc_item_company(index)).Append("@").Append(cc_item_department(index)).Append("@").Append(cc_item_name(index)).Append(symbol)
+                cc_company_type.Append(cc_item_company(index)).Append("@").Append(cc_item_type(index)).Append(symbol)
+                cc_company_department_type.Append(cc_item_company(index)).Append("@").Append(cc_item_department(index)).Append("@").Append(cc_item_type(index)).Append(symbol)
+                cc_company_name_job_title.Append(cc_item_company(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_job_title(index)).Append(symbol)
+                cc_company_department_name_job_title.Append(cc_item_company(index)).Append("@").Append(cc_item_department(index)).Append("@").Append(cc_item_name(index)).Append(cc_item_job_title(index)).Append(symbol)
 
             Next
 
             If cc_name.ToString() <> "" Then
                 data.Add(StringResources.StringLookup.GetString(11914), cc_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(11940), cc_email_address.ToString)
-                data.Add(StringResources.StringLookup.GetString(11978), cc_recipient_type.ToString)
-                data.Add(StringResources.StringLookup.GetString(12010), cc_entry_id.ToString)
-                data.Add(StringResources.StringLookup.GetString(12040), cc_event_entry_id.ToString)
+                data.Add(StringResources.StringLookup.GetString(11940), cc_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(11978), cc_company.ToString)
+                data.Add(StringResources.StringLookup.GetString(12010), cc_department.ToString)
+                data.Add(StringResources.StringLookup.GetString(12040), cc_job_title.ToString)
 
-                data.Add(StringResources.StringLookup.GetString(12066), cc_name_event.ToString)
-                data.Add(StringResources.StringLookup.GetString(12110), cc_entry_name_event.ToString)
+                data.Add(StringResources.StringLookup.GetString(12066), cc_name_job_title.ToString)
+                data.Add(StringResources.StringLookup.GetString(12110), cc_department_name_job_title.ToString)
 
-                data.Add(StringResources.StringLookup.GetString(12176), cc_type_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(12226), cc_type_entry_name.ToString)
-                data.Add(StringResources.StringLookup.GetString(12298), cc_type_email.ToString)
-                data.Add(StringResources.StringLookup.GetString(12360), cc_type_entry_email.ToString)
-                data.Add(StringResources.StringLookup.GetString(12444), cc_type_name_event.ToString)
-                data.Add(StringResources.StringLookup.GetString(12512), cc_type_entry_name_event.ToString)
+                data.Add(StringResources.StringLookup.GetString(12176), cc_company_name.ToString)
+                data.Add(StringResources.StringLookup.GetString(12226), cc_company_department_name.ToString)
+                data.Add(StringResources.StringLookup.GetString(12298), cc_company_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(12360), cc_company_department_type.ToString)
+                data.Add(StringResources.StringLookup.GetString(12444), cc_company_name_job_title.ToString)
+                data.Add(StringResources.StringLookup.GetString(12512), cc_company_department_name_job_title.ToString)
             End If
         Else
             data.Add(StringResources.StringLookup.GetString(11914), "")
