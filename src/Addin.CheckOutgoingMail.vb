@@ -35,14 +35,14 @@ Partial Public Class Addin
             ' The rules are rebuilt only when the XML was written after the last load, so an edit
             ' with an equal timestamp is not picked up. A missing file gives the oldest date
             ' File.GetLastWriteTime returns and never triggers a reload.
-            Dim xmlLastWirteTime As Date = File.GetLastWriteTime(MailCheckSettingXml)
+            Dim xmlLastWriteTime As Date = File.GetLastWriteTime(MailCheckSettingXml)
             If (mailRules Is Nothing) Then
                 mailRules = New MailRules(MailCheckSettingXml)
-                _lastCheckTime = xmlLastWirteTime
+                _lastCheckTime = xmlLastWriteTime
             Else
-                If _lastCheckTime < xmlLastWirteTime Then
+                If _lastCheckTime < xmlLastWriteTime Then
                     mailRules = New MailRules(MailCheckSettingXml)
-                    _lastCheckTime = xmlLastWirteTime
+                    _lastCheckTime = xmlLastWriteTime
                 End If
             End If
 
@@ -384,17 +384,17 @@ Partial Public Class Addin
 
             '宛先確認
             If (mailRules.MultipleToCheck) Then
-                Dim greetingCount As Integer = 0
+                Dim titleCount As Integer = 0
                 For Each checkKeyword As String In mailRules.MultipleToKeywords
                     If (headerBody.IndexOf(checkKeyword, 0, StringComparison.CurrentCultureIgnoreCase) >= 0) Then
                         ' 999 exceeds any realistic recipient count, so a matching keyword
                         ' suppresses the count warning below.
-                        greetingCount = 999
+                        titleCount = 999
                         greetingCheck = True
                         Exit For
                     End If
                 Next
-                If (greetingCount = 0) Then
+                If (titleCount = 0) Then
                     ' pos starts again at 0 for each keyword in both title lists.
                     ' Title keywords must be non-empty: an empty one matches at every position,
                     ' and once pos passes the end, IndexOf throws into the outer handler.
@@ -403,7 +403,7 @@ Partial Public Class Addin
                         For Each checkKey As String In mailRules.OuterTitles
                             pos = 0
                             While headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) >= 0
-                                greetingCount += 1
+                                titleCount += 1
                                 pos = headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) + 1
                             End While
                         Next
@@ -412,7 +412,7 @@ Partial Public Class Addin
                         For Each checkKey As String In mailRules.InnerTitles
                             pos = 0
                             While headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) >= 0
-                                greetingCount += 1
+                                titleCount += 1
                                 pos = headerBody.IndexOf(checkKey, pos, StringComparison.CurrentCultureIgnoreCase) + 1
                             End While
                         Next
@@ -420,11 +420,11 @@ Partial Public Class Addin
                 End If
                 ' Example: with 3 recipients and 2 title hits, the 7208 message is formatted with
                 ' 3 and 2; with 0 hits, 7102 is used instead.
-                If ((mailRules.OuterTitlesCheck Or mailRules.InnerTitlesCheck) And greetingCount < totalNum) Then
-                    If (greetingCount = 0) Then
+                If ((mailRules.OuterTitlesCheck Or mailRules.InnerTitlesCheck) And titleCount < totalNum) Then
+                    If (titleCount = 0) Then
                         dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7102), totalNum))
                     Else
-                        dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7208), totalNum, greetingCount))
+                        dtError.Rows.Add(StringLookup.GetString(5856), String.Format(StringLookup.GetString(7208), totalNum, titleCount))
                     End If
                 End If
             End If
@@ -734,12 +734,12 @@ Partial Public Class Addin
                 ' The delay is applied only when no delivery time is set yet, so a time the user
                 ' chose is not overwritten.
                 If (CallByName(item, StringLookup.GetString(8736), CallType.Get) = #1/1/4501#) Then
-                    Dim intDelayDeliverTime As Double = 0
-                    Double.TryParse(frmResult.NumericUpDownDeferredDeliveryTime.Value, intDelayDeliverTime)
+                    Dim delayDeliverTime As Double = 0
+                    Double.TryParse(frmResult.NumericUpDownDeferredDeliveryTime.Value, delayDeliverTime)
                     ' The value is in minutes, and anything below 1 means no delay. Example: 5
                     ' sets delivery to now plus 5 minutes.
-                    If (intDelayDeliverTime >= 1) Then
-                        CallByName(item, StringLookup.GetString(8736), CallType.Let, Date.Now.AddMinutes(intDelayDeliverTime))
+                    If (delayDeliverTime >= 1) Then
+                        CallByName(item, StringLookup.GetString(8736), CallType.Let, Date.Now.AddMinutes(delayDeliverTime))
                     End If
                 End If
 

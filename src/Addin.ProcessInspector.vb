@@ -319,8 +319,8 @@ Partial Public Class Addin
                                     '填写收件人、抄送人、密件抄送人
                                     mailItemEmailTemplateXmlDoc = Nothing
                                     Dim mailItemRecipients = mailItem.Recipients
-                                    Dim addedCount As Integer
-                                    AddRecipients(mailItemRecipients, finalTo, finalCc, finalBcc, addedCount)
+                                    Dim bccCount As Integer
+                                    AddRecipients(mailItemRecipients, finalTo, finalCc, finalBcc, bccCount)
                                     ' The template's To recipients decide the outer mail as the
                                     ' mail's own did: no domain or address rule matches one.
                                     For Each templateTo As Recipient In mailItem.Recipients

@@ -27,7 +27,7 @@ Partial Public Class Addin
         _content = ""
         _attachment = ""
         Dim outlookVersion As Integer
-        Dim summaryItemIndex As Integer
+        Dim bccCount As Integer
         Try
 
             If control.Tag <> "" Then
@@ -128,7 +128,7 @@ Partial Public Class Addin
                         End If
 
                         Dim recipients As NetOffice.OutlookApi.Recipients = summaryItem.Recipients
-                        AddRecipients(recipients, _to, _cc, _bcc, summaryItemIndex)
+                        AddRecipients(recipients, _to, _cc, _bcc, bccCount)
 
                         If _subject <> "" Then
                             ' A subject the user already typed is kept; the template subject is
@@ -358,7 +358,7 @@ Partial Public Class Addin
     ''' Addresses are split on both ";" and ","; each piece is passed to Recipients.Add as is.
     ''' Returns the ResolveAll result, or False after showing the error.
     ''' </summary>
-    Private Function AddRecipients(ByRef recipients As NetOffice.OutlookApi.Recipients, _to As String, _cc As String, _bcc As String, ByRef outlookIndex As Integer) As Boolean
+    Private Function AddRecipients(ByRef recipients As NetOffice.OutlookApi.Recipients, _to As String, _cc As String, _bcc As String, ByRef bccCount As Integer) As Boolean
 
         Dim ret As Boolean = False
         Dim toRecipient As NetOffice.OutlookApi.Recipient = Nothing
@@ -391,7 +391,7 @@ Partial Public Class Addin
                 For Each _bccMail In _bccMailArr
                     bccRecipient = recipients.Add(_bccMail)
                     bccRecipient.Type = NetOffice.OutlookApi.Enums.OlMailRecipientType.olBCC
-                    outlookIndex += 1
+                    bccCount += 1
                 Next
             End If
             ret = recipients.ResolveAll()

@@ -27,11 +27,9 @@ Public Class Globle
     Public Shared Sub ShowMessage(message As String, Optional ex As Exception = Nothing, Optional needShowStack As Boolean = False)
         Dim InnerEx As String = ""
         If ex IsNot Nothing AndAlso ex.InnerException IsNot Nothing Then
-
-            Dim Enkaigyou = vbCrLf
-            InnerEx = InnerEx & Enkaigyou & ex.InnerException.Message
+            InnerEx = InnerEx & vbCrLf & ex.InnerException.Message
             If ex.InnerException.InnerException IsNot Nothing Then
-                InnerEx = InnerEx & Enkaigyou & ex.InnerException.InnerException.Message
+                InnerEx = InnerEx & vbCrLf & ex.InnerException.InnerException.Message
             End If
 
         End If
