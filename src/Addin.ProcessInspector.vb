@@ -227,21 +227,21 @@ Partial Public Class Addin
                                             mailRules.ReplyMessageTemplateCheck) And
                         Not (innerCount = 0 And mailItem.Subject.IndexOf("SUBJECT_PREFIX") = 0) Then
 
-                        Dim f = New DialogNewMailItem()
+                        Dim templateDialog = New DialogNewMailItem()
 
                         ' When both template flags are set, the new-mail template key wins even
                         ' for a reply.
                         If mailRules.NewMessageTemplateCheck Then
-                            f.TemplatePathKey = TemplatePathKeys.新建邮件模板
+                            templateDialog.TemplatePathKey = TemplatePathKeys.新建邮件模板
                         ElseIf mailRules.ReplyMessageTemplateCheck Then
 
-                            f.TemplatePathKey = TemplatePathKeys.回复邮件模板
+                            templateDialog.TemplatePathKey = TemplatePathKeys.回复邮件模板
 
                         End If
 
-                        If f.ShowDialog() = DialogResult.OK Then
+                        If templateDialog.ShowDialog() = DialogResult.OK Then
 
-                            If f.CheckBoxHideMe.Checked Then
+                            If templateDialog.CheckBoxHideMe.Checked Then
 
                                 Dim myXmlDoc As New Xml.XmlDocument()
                                 ' With no resolver, the document's external entities and DTDs are
@@ -272,18 +272,18 @@ Partial Public Class Addin
                                 Dim hashArray As New Hashtable()
 
                                 '加载模板
-                                If Not f.SelectedTemplatePath = "" Then
+                                If Not templateDialog.SelectedTemplatePath = "" Then
 
                                     ' Returning here skips the required CC/BCC additions for this
                                     ' mail.
-                                    If Not File.Exists(f.SelectedTemplatePath) Then
-                                        ShowMessage(String.Format(TemplateMessages.找不到邮件模板文件, f.SelectedTemplatePath), Nothing, False)
+                                    If Not File.Exists(templateDialog.SelectedTemplatePath) Then
+                                        ShowMessage(String.Format(TemplateMessages.找不到邮件模板文件, templateDialog.SelectedTemplatePath), Nothing, False)
                                         Return
                                     End If
 
                                     Dim mailItemEmailTemplateXmlDoc As New Xml.XmlDocument()
                                     mailItemEmailTemplateXmlDoc.XmlResolver = Nothing
-                                    mailItemEmailTemplateXmlDoc.Load(f.SelectedTemplatePath)
+                                    mailItemEmailTemplateXmlDoc.Load(templateDialog.SelectedTemplatePath)
 
                                     ' Each node that is missing leaves its field as "".
                                     If mailItemEmailTemplateXmlDoc.SelectSingleNode("/Setting/mail/to") IsNot Nothing Then
@@ -425,7 +425,7 @@ Partial Public Class Addin
                                             ShowMessage(String.Format(TemplateMessages.找不到邮件模板文件, file1), Nothing, False)
 
                                             '出个编辑窗
-                                            Dim form As New FormEditMailTemplate(f.SelectedTemplatePath, True)
+                                            Dim form As New FormEditMailTemplate(templateDialog.SelectedTemplatePath, True)
                                             form.Show()
                                             Return
 
