@@ -139,7 +139,7 @@ Partial Public Class Addin
 
             Dim attachmentTargetSize As Double = 0
             Dim replaceList = New List(Of KeywordReplace)
-            Dim orginalReplaceRegEx As String = StringLookup.GetString(5096)
+            Dim originalReplaceRegEx As String = StringLookup.GetString(5096)
             Dim replaceStr As String = StringLookup.GetString(5160)
 
             If (mailRules.AttachmentCheck) Then
@@ -157,7 +157,7 @@ Partial Public Class Addin
                             Else
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5356), checkKeyword))
                             End If
-                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
+                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(originalReplaceRegEx, checkKeyword)))
                             Exit For
                         ElseIf (CallByName(item, StringLookup.GetString(5460), CallType.Get).ToString.Contains(checkKeyword)) Then
                             If (CallByName(CallByName(item, StringLookup.GetString(5228), CallType.Get), StringLookup.GetString(5254), CallType.Get) > 0 And attachmentTargetSize = 0) Then
@@ -165,7 +165,7 @@ Partial Public Class Addin
                             Else
                                 dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(5478), checkKeyword))
                             End If
-                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
+                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(originalReplaceRegEx, checkKeyword)))
                             Exit For
                         End If
                     Next
@@ -312,7 +312,7 @@ Partial Public Class Addin
                         ' sending.
                         If (mixMailSending) Then
                             dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(6322), checkKeyword))
-                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
+                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(originalReplaceRegEx, checkKeyword)))
                             Exit For
                         End If
                     End If
@@ -325,7 +325,7 @@ Partial Public Class Addin
                         titleCheck = True
                         If (mixMailSending) Then
                             dtError.Rows.Add(StringLookup.GetString(5280), String.Format(StringLookup.GetString(6402), checkKeyword))
-                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(orginalReplaceRegEx, checkKeyword)))
+                            replaceList.Add(New KeywordReplace(checkKeyword, String.Format(originalReplaceRegEx, checkKeyword)))
                             Exit For
                         End If
                     End If

@@ -181,7 +181,7 @@ End Sub
         ' caller's value stays unchanged.
         If doc.SelectSingleNode(XmlPath) IsNot Nothing Then If doc.SelectSingleNode(XmlPath).Attributes(AttributeName) IsNot Nothing Then ItemAttribute = doc.SelectSingleNode(XmlPath).Attributes(AttributeName).Value
     End Sub
-    Private Sub WriteChedkItemATB(doc As Xml.XmlDocument, XmlPath As String, AttributeName As String, ByRef ItemAttribute As Boolean)
+    Private Sub WriteCheckItemATB(doc As Xml.XmlDocument, XmlPath As String, AttributeName As String, ByRef ItemAttribute As Boolean)
         ' Boolean.TryParse sets the target to False when it fails, so an attribute such as
         ' "yes" or "1" turns a default of True off. A missing node or attribute leaves the
         ' default alone. "true" and "False" both parse, in any case.
@@ -217,7 +217,7 @@ Catch ex As Exception
 	' corrupt-file message.
 	Throw ex
 End Try
-            WriteChedkItemATB(doc, NoMissAddinResources.MailRulesCheck, NoMissAddinResources.check, MailRulesCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.MailRulesCheck, NoMissAddinResources.check, MailRulesCheck)
 
             ' These three values share one node as separate attributes and stay strings. A
             ' missing attribute keeps "1", "5" or "10".
@@ -227,62 +227,62 @@ End Try
 
             Dim Columns1 As String() = {NoMissAddinResources.Domain, NoMissAddinResources.FullDomain, NoMissAddinResources.AlternateDomain}
             CreateHashSetByXmlPath(doc, NoMissAddinResources.Domains, Columns1, Domains)
-            WriteChedkItemATB(doc, NoMissAddinResources.DomainsCheck, NoMissAddinResources.check, DomainsCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DomainsCheck, NoMissAddinResources.check, DomainsCheck)
 
 
             Dim Columns2 As String() = {NoMissAddinResources.Email, NoMissAddinResources.UserId, NoMissAddinResources.AlternateDomain}
             CreateHashSetByXmlPath(doc, NoMissAddinResources.Emails, Columns2, Emails)
-            WriteChedkItemATB(doc, NoMissAddinResources.EmailsCheck, NoMissAddinResources.check, EmailsCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.EmailsCheck, NoMissAddinResources.check, EmailsCheck)
 
 
 
             CreateListByXmlPath(doc, NoMissAddinResources.AttachmentKeywords, AttachmentKeywords)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.check, AttachmentCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.NeedZip, NeedZip)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.NeedPassword, NeedPassword)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.check, AttachmentCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.NeedZip, NeedZip)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.NeedPassword, NeedPassword)
 
             ' This stays a string. An empty element gives "", and no numeric check is made
             ' here.
             WriteItemVAL(doc, NoMissAddinResources.MaxAttachmentSize, MaxAttachmentSize)
 
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludePNG, ExcludePNGCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeMSG, ExcludeMSGCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeICS, ExcludeICSCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeVCF, ExcludeVCFCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeOthers, ExcludeOthersCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludePNG, ExcludePNGCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeMSG, ExcludeMSGCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeICS, ExcludeICSCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeVCF, ExcludeVCFCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.AttachmentCheck, NoMissAddinResources.ExcludeOthers, ExcludeOthersCheck)
 
             WriteItemVAL(doc, NoMissAddinResources.ExcludeOthersExts, ExcludeOthersExts)
 
             CreateListByXmlPath(doc, NoMissAddinResources.PasswordKeywords, PasswordKeywords)
-            WriteChedkItemATB(doc, NoMissAddinResources.PasswordCheck, NoMissAddinResources.check, PasswordCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.PasswordCheck, NoMissAddinResources.check, PasswordCheck)
 
             CreateListByXmlPath(doc, NoMissAddinResources.SecretKeywords, SecretKeywords)
-            WriteChedkItemATB(doc, NoMissAddinResources.SecretCheck, NoMissAddinResources.check, SecretCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.SecretCheck, NoMissAddinResources.check, SecretCheck)
 
 
             CreateListByXmlPath(doc, NoMissAddinResources.InnerGreetings, InnerGreetings)
-            WriteChedkItemATB(doc, NoMissAddinResources.InnerGreetingsCheck, NoMissAddinResources.check, InnerGreetingsCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.InnerGreetingsCheck, NoMissAddinResources.check, InnerGreetingsCheck)
 
             CreateListByXmlPath(doc, NoMissAddinResources.OuterGreetings, OuterGreetings)
-            WriteChedkItemATB(doc, NoMissAddinResources.OuterGreetingsCheck, NoMissAddinResources.check, OuterGreetingsCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.OuterGreetingsCheck, NoMissAddinResources.check, OuterGreetingsCheck)
 
             CreateListByXmlPath(doc, NoMissAddinResources.InnerTitles, InnerTitles)
-            WriteChedkItemATB(doc, NoMissAddinResources.InnerTitlesCheck, NoMissAddinResources.check, InnerTitlesCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.InnerTitlesCheck, NoMissAddinResources.check, InnerTitlesCheck)
 
             CreateListByXmlPath(doc, NoMissAddinResources.OuterTitles, OuterTitles)
-            WriteChedkItemATB(doc, NoMissAddinResources.OuterTitlesCheck, NoMissAddinResources.check, OuterTitlesCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.OuterTitlesCheck, NoMissAddinResources.check, OuterTitlesCheck)
 
 
             CreateListByXmlPath(doc, NoMissAddinResources.MultipleToKeywords, MultipleToKeywords)
 
-            WriteChedkItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.check, MultipleToCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.CheckExchangeServerMailAddress, CheckExchangeServerMailAddress)
-            WriteChedkItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.CheckShowConfirmCheckBox, CheckShowConfirmCheckBox)
+            WriteCheckItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.check, MultipleToCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.CheckExchangeServerMailAddress, CheckExchangeServerMailAddress)
+            WriteCheckItemATB(doc, NoMissAddinResources.MultipleToCheck, NoMissAddinResources.CheckShowConfirmCheckBox, CheckShowConfirmCheckBox)
 
 
             Dim Columns3 As String() = {NoMissAddinResources.Descriptor, NoMissAddinResources.Message, NoMissAddinResources.AlternateDomain}
             CreateDatatableByXmlPath(doc, NoMissAddinResources.CustomizeKeywords, Columns3, CustomizeKeywords)
-            WriteChedkItemATB(doc, NoMissAddinResources.CustomizeCheck, NoMissAddinResources.check, CustomizeCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.CustomizeCheck, NoMissAddinResources.check, CustomizeCheck)
 
             WriteItemVAL(doc, NoMissAddinResources.PasswordMailBody, PasswordMailBody)
             WriteItemVAL(doc, NoMissAddinResources.DefaultPassword, DefaultPassword)
@@ -302,33 +302,33 @@ End Try
 
             Dim Columns4 As String() = {NoMissAddinResources.Email, NoMissAddinResources.UserId, NoMissAddinResources.AlternateDomain}
             CreateHashSetByXmlPath(doc, NoMissAddinResources.MustCCEmails, Columns4, MustCCEmails) '必须CC的邮件。
-            WriteChedkItemATB(doc, NoMissAddinResources.MustCCCheck, NoMissAddinResources.check, MustCCCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.MustCCCheck, NoMissAddinResources.OnlyOuter, MustCCOnlyOuter)
+            WriteCheckItemATB(doc, NoMissAddinResources.MustCCCheck, NoMissAddinResources.check, MustCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.MustCCCheck, NoMissAddinResources.OnlyOuter, MustCCOnlyOuter)
 
 
             Dim Columns5 As String() = {NoMissAddinResources.Email, NoMissAddinResources.UserId, NoMissAddinResources.AlternateDomain}
             CreateHashSetByXmlPath(doc, NoMissAddinResources.MustBCCEmails, Columns5, MustBCCEmails) '必须BCC的邮件。
-            WriteChedkItemATB(doc, NoMissAddinResources.MustBCCCheck, NoMissAddinResources.check, MustBCCCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.MustBCCCheck, NoMissAddinResources.OnlyOuter, MustBCCOnlyOuter)
+            WriteCheckItemATB(doc, NoMissAddinResources.MustBCCCheck, NoMissAddinResources.check, MustBCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.MustBCCCheck, NoMissAddinResources.OnlyOuter, MustBCCOnlyOuter)
 
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.check, DefaultReplyOuterCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.AddCCCheck, DefaultReplyOuterAddCCCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.AddBCCCheck, DefaultReplyOuterAddBCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.check, DefaultReplyOuterCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.AddCCCheck, DefaultReplyOuterAddCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyOuterCheck, NoMissAddinResources.AddBCCCheck, DefaultReplyOuterAddBCCCheck)
             ' The reply text is the inner text of the same node whose attributes hold the
             ' check flags.
             WriteItemVAL(doc, NoMissAddinResources.DefaultReplyOuterCheck, DefaultReplyOuter)
 
 
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.check, DefaultReplyInnerCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.AddCCCheck, DefaultReplyInnerAddCCCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.AddBCCCheck, DefaultReplyInnerAddBCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.check, DefaultReplyInnerCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.AddCCCheck, DefaultReplyInnerAddCCCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.DefaultReplyInnerCheck, NoMissAddinResources.AddBCCCheck, DefaultReplyInnerAddBCCCheck)
             ' This uses the same layout as the outer reply: the flags are attributes and the
             ' text is the node content.
             WriteItemVAL(doc, NoMissAddinResources.DefaultReplyInnerCheck, DefaultReplyInner)
 
             ' [new] is bracketed because New is a Visual Basic keyword.
-            WriteChedkItemATB(doc, NoMissAddinResources.TemplateAction, NoMissAddinResources.Action.[new], NewMessageTemplateCheck)
-            WriteChedkItemATB(doc, NoMissAddinResources.TemplateAction, NoMissAddinResources.Action.reply, ReplyMessageTemplateCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.TemplateAction, NoMissAddinResources.Action.[new], NewMessageTemplateCheck)
+            WriteCheckItemATB(doc, NoMissAddinResources.TemplateAction, NoMissAddinResources.Action.reply, ReplyMessageTemplateCheck)
 
         Catch ex As Exception
             MessageBox.Show(NoMissAddinResources.Skip_the_corrupt_Operation, NoMissAddinResources.[Error], MessageBoxButtons.OK, MessageBoxIcon.Stop)
